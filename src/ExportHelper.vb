@@ -1,0 +1,47 @@
+Public Class ExportHelper
+    Public Enum EnumExportType
+        CSV
+        XLS
+        XML
+    End Enum
+
+    ''' <summary>
+    ''' Writes the current search result to Path. A file already at Path is first renamed aside, so
+    ''' a failed export can put it back.
+    ''' </summary>
+    Public Shared Sub Export(ByVal Path As String, ByVal ExportType As EnumExportType)
+        Dim AppPath As String = ""
+        Dim BackupPath As String = ""
+        Try
+            If My.Computer.FileSystem.FileExists(Path) Then
+                ' The file-time suffix gives a backup name unique to this export, formed as Path &
+                ' "." & the file time.
+                AppPath = Now.ToFileTime
+                BackupPath = Path & "." & AppPath
+                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf("\") + 1) & "." & AppPath)
+            End If
+            Select Case ExportType
+                Case EnumExportType.CSV
+                    MainLib.gSearchDB.ExportResult(Path, 0)
+                Case EnumExportType.XLS
+                    MainLib.gSearchDB.ExportResult(Path, 1)
+                Case EnumExportType.XML
+                    Dim dt As DataTable = MainLib.gSearchDB.ExportDataTable()
+                    dt.WriteXml(Path)
+            End Select
+            ' The backup is removed only after the export step has returned without throwing.
+            If My.Computer.FileSystem.FileExists(BackupPath) Then
+                My.Computer.FileSystem.DeleteFile(BackupPath, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            End If
+            If MsgBox(String.Format("Export to {0} Completed!{1}Do you want to open it?", Path, vbCrLf), CType(MsgBoxStyle.Information + MsgBoxStyle.YesNo, MsgBoxStyle)) = MsgBoxResult.Yes Then
+                System.Diagnostics.Process.Start(Path)
+            End If
+        Catch ex As Exception
+            ExpHelper.ErrorReport(ex, "")
+            ' On failure the renamed original is moved back to Path.
+            If My.Computer.FileSystem.FileExists(BackupPath) Then
+                My.Computer.FileSystem.RenameFile(BackupPath, Path)
+            End If
+        End Try
+    End Sub
+End Class
