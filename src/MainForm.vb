@@ -787,6 +787,21 @@ Public Class MainForm
     End Property
 
     ''' <summary>
+    ''' Opens the definition dialog of the selected preset: DlgEmailDefine for e-mail, else
+    ''' DlgDefine, whose OK re-compares after a scan; then the view is filtered again. The
+    ''' callers disable Search first, so it is enabled again here.
+    ''' </summary>
+    Public Sub OnDefine(ByVal IsMP3 As Boolean, ByVal Selected As Integer)
+        If Selected = DlgDefine.DefineType.Email Then
+            If mMainSearchPanel.mdlgEmailDefine Is Nothing Then mMainSearchPanel.mdlgEmailDefine = New DlgEmailDefine()
+            If mMainSearchPanel.mdlgEmailDefine.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then pnlResult.RefreshResult(MainLib.gSearchDB, True, Nothing, True)
+        ElseIf mMainSearchPanel.mdlgDefine.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            RefreshResult()
+        End If
+        mMainSearchPanel.BtnSearch.Enabled = True
+    End Sub
+
+    ''' <summary>
     ''' Reads mdlgDefine directly, so the define dialog must exist before this is called.
     ''' </summary>
     Public Sub RefreshResult()

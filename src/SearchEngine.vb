@@ -18,6 +18,19 @@ Public Class SearchEngine
     Private mWorkingPath As SearchPath
     Private mExclFolders As New Specialized.StringCollection
 
+    ''' <summary>
+    ''' SearchArgs.DateChoice: the index of DlgDefine's cmbDate (0 to 4), or NotSet (-1) when
+    ''' a date range is given instead.
+    ''' </summary>
+    Public Enum DateChoice
+        NotSet = -1
+        NoChoice = 0
+        Today
+        ThisWeek
+        ThisMonth
+        CustomRange
+    End Enum
+
     Public Enum enumSourceType
         FileSystem
         Emails

@@ -1,13 +1,13 @@
 Public Class StatHelper
 
     ''' <summary>
-    ''' Cutting at the last backslash drops the final folder of the per-user application data path,
+    ''' Cutting at the last directory separator drops the final folder of the per-user application data path,
     ''' so the file sits one level above it.
     ''' </summary>
     Private Shared AccumXMLPath As String = _
-    My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.LastIndexOf("\")) & "\stat.xml"
+    My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\stat.xml"
     Private Shared MonthlyXMLPath As String = _
-    My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.LastIndexOf("\")) & "\monthlystat.xml"
+    My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.Substring(0, My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\monthlystat.xml"
 
     ''' <summary>
     ''' Each value is used as a column index into the first row, so the order must match the column

@@ -501,4 +501,260 @@ Namespace NoCloneService
         End Function
     End Class
     
+    '''<remarks/>
+    Public Delegate Sub HelloWorldCompletedEventHandler(ByVal sender As Object, ByVal e As HelloWorldCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class HelloWorldCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub GetVersionNumberCompletedEventHandler(ByVal sender As Object, ByVal e As GetVersionNumberCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class GetVersionNumberCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub SubcribeCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    '''<remarks/>
+    Public Delegate Sub IsUpdatesCompletedEventHandler(ByVal sender As Object, ByVal e As IsUpdatesCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class IsUpdatesCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As Boolean
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), Boolean)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub GetUpdateDetailCompletedEventHandler(ByVal sender As Object, ByVal e As GetUpdateDetailCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class GetUpdateDetailCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub IsCriticalUpdateCompletedEventHandler(ByVal sender As Object, ByVal e As IsCriticalUpdateCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class IsCriticalUpdateCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As Boolean
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), Boolean)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub TellFriendCompletedEventHandler(ByVal sender As Object, ByVal e As TellFriendCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class TellFriendCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub InsertTellFriendRecordCompletedEventHandler(ByVal sender As Object, ByVal e As InsertTellFriendRecordCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class InsertTellFriendRecordCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub InsertRegCodeCompletedEventHandler(ByVal sender As Object, ByVal e As InsertRegCodeCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class InsertRegCodeCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As String
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), String)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub GetScoreCompletedEventHandler(ByVal sender As Object, ByVal e As GetScoreCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class GetScoreCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As Long
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), Long)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub SubmitScoreCompletedEventHandler(ByVal sender As Object, ByVal e As SubmitScoreCompletedEventArgs)
+
+    '''<remarks/>
+    Public Class SubmitScoreCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As Boolean
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), Boolean)
+            End Get
+        End Property
+    End Class
+
+    '''<remarks/>
+    Public Delegate Sub SubmitScore2CompletedEventHandler(ByVal sender As Object, ByVal e As SubmitScore2CompletedEventArgs)
+
+    '''<remarks/>
+    Public Class SubmitScore2CompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        '''<remarks/>
+        Public ReadOnly Property Result() As Boolean
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return CType(Me.results(0), Boolean)
+            End Get
+        End Property
+    End Class
+
 End Namespace

@@ -195,4 +195,36 @@ Namespace com.beltarix.service
         End Property
     End Class
     
+
+    '''<remarks/>
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="SpreadWebServiceSoapBinding", [Namespace]:="http://service.beltarix.com")>  _
+    Public Class SpreadWebService
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+        Public Sub New()
+            MyBase.New
+            Me.Url = My.MySettings.Default.NoClone4_com_beltarix_service_SpreadWebService
+        End Sub
+
+        '''<remarks/>
+        <System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestNamespace:="http://service.beltarix.com", ResponseNamespace:="http://service.beltarix.com")>  _
+        Public Function addSubscriberByEmail(ByVal loginEmail As String, ByVal loginPassword As String, ByVal email As String, ByVal subscription As String, ByVal doubleOptIn As DoubleOptIn) As <System.Xml.Serialization.SoapElementAttribute("addSubscriberByEmailReturn")> Boolean
+            Dim results() As Object = Me.Invoke("addSubscriberByEmail", New Object() {loginEmail, loginPassword, email, subscription, doubleOptIn})
+            Return CType(results(0),Boolean)
+        End Function
+    End Class
+
+    '''<remarks/>
+    <System.Xml.Serialization.SoapTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
+    Public Enum DoubleOptIn
+        [On]
+        Off
+    End Enum
+
+    '''<remarks/>
+    <System.Xml.Serialization.SoapTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
+    Public Class CampaignStatus
+    End Class
 End Namespace

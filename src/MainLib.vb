@@ -1,0 +1,78 @@
+''' <summary>
+''' Program-wide state and small helpers shared by the forms: the working database, the user's
+''' "don't show again" choices, the current search session, and message and format helpers.
+''' </summary>
+Public Module MainLib
+
+    Public gSearchDB As SearchDB
+    ''' <summary>True once the current scan's totals have entered the statistics.</summary>
+    Public gHaveScanned As Boolean
+
+    Friend Structure UserSettings
+        Public DontShowWarnExcludedWin As Boolean
+        Public DontShowSrchPersonal As Boolean
+        Public ShowAtStartup As Boolean
+    End Structure
+
+    Friend Structure SearchSessionState
+        Public isModified As Boolean
+        Public WorkingFile As String
+    End Structure
+
+    Friend gUserSettings As UserSettings
+    Friend gSrchSession As SearchSessionState
+
+    ''' <summary>Size in bytes as a short text such as "1.5 MB".</summary>
+    Public Function FormatFileSize(ByVal Size As Long) As String
+        Dim Units() As String = {"bytes", "KB", "MB", "GB", "TB"}
+        Dim Value As Double = Size
+        Dim i As Integer = 0
+        Do While Math.Abs(Value) >= 1024 AndAlso i < Units.Length - 1
+            Value /= 1024
+            i += 1
+        Loop
+        If i = 0 Then Return Size & " " & Units(0)
+        Return Value.ToString("0.##") & " " & Units(i)
+    End Function
+
+    Public Function EmailIsValid(ByVal Email As String) As Boolean
+        Return Text.RegularExpressions.Regex.IsMatch(Email & "", "^[^@\s]+@[^@\s]+\.[^@\s]+$")
+    End Function
+
+    ''' <summary>The error handlers' report: logged, then shown with its number.</summary>
+    Public Sub ReportError(ByVal ErrNumber As Integer, ByVal Message As String)
+        AppLogHelper.LogException(New Exception(Message & " (" & ErrNumber & ")"), "")
+        MsgBox(Message & vbCrLf & "Error " & ErrNumber, MsgBoxStyle.Exclamation)
+    End Sub
+
+    Public Function IsNetworkDrive(ByVal Path As String) As Boolean
+        Try
+            Return Path.StartsWith("\\") OrElse New IO.DriveInfo(IO.Path.GetPathRoot(Path)).DriveType = IO.DriveType.Network
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Shows frmMyMsgBox unless the user ticked "don't show again" for this message before;
+    ''' a tick on OK is kept in DontShow.
+    ''' </summary>
+    Friend Sub MyMsgBoxNSettings(ByRef DontShow As Boolean, ByVal Message As String, ByVal Title As String, ByVal IconType As frmMyMsgBox.enumIconType)
+        If DontShow Then Exit Sub
+        Dim Box As New frmMyMsgBox
+        Box.Message = Message
+        Box.Title = Title
+        Box.IconType = IconType
+        Box.ShowDialog()
+        DontShow = (Box.Rtn = frmMyMsgBox.enumMyMsgBoxRtn.rtnChecked)
+    End Sub
+
+    ''' <summary>Opens a web page in the user's browser.</summary>
+    Public Sub NavigateURL(ByVal URL As String, ByVal hwnd As Integer)
+        Try
+            Process.Start(URL)
+        Catch ex As Exception
+            AppLogHelper.LogException(ex, URL)
+        End Try
+    End Sub
+End Module
