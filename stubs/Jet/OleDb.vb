@@ -381,7 +381,14 @@ Namespace Global.System.Data.OleDb
                 mNames.Add(r.GetName(i))
                 mDeclared.Add(r.GetDataTypeName(i))
             Next
-            If (behavior And (CommandBehavior.KeyInfo Or CommandBehavior.SchemaOnly)) <> 0 Then mSchema = r.GetSchemaTable()
+            If (behavior And (CommandBehavior.KeyInfo Or CommandBehavior.SchemaOnly)) <> 0 Then
+                mSchema = r.GetSchemaTable()
+                ' Jet reports every column but the key as nullable; a NULL written to a yes/no
+                ' column becomes 0 in the table (NOT NULL ON CONFLICT REPLACE DEFAULT 0).
+                For Each row As DataRow In mSchema.Rows
+                    If Not True.Equals(row("IsKey")) Then row("AllowDBNull") = True
+                Next
+            End If
             If (behavior And CommandBehavior.SchemaOnly) = 0 Then
                 While r.Read()
                     Dim values(r.FieldCount - 1) As Object
