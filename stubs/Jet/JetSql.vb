@@ -219,6 +219,7 @@ Namespace Global.System.Data.OleDb
                 If into > 0 AndAlso (from < 0 OrElse into < from) Then
                     Dim n As Integer = NextTok(toks, into)
                     Dim last As Integer = n
+                    Dim name As String = toks(n).T
                     If toks(n).K = Kind.Bracket AndAlso toks(n).T.Contains(";") Then
                         ' [Text;DATABASE=dir].[file.csv] or [Excel 8.0;DATABASE=file].[Sheet]
                         last = NextTok(toks, NextTok(toks, n))
@@ -231,7 +232,7 @@ Namespace Global.System.Data.OleDb
                         export.Query = Join(toks)
                         Return result
                     End If
-                    result.Add("CREATE TABLE " & toks(n).T & " AS " & Join(toks))
+                    result.Add("CREATE TABLE " & name & " AS " & Join(toks))
                     Return result
                 End If
             ElseIf toks(first).Is_("update") Then
