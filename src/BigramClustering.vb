@@ -3,6 +3,8 @@
 ''' bytes), two files are as similar as the cosine of their profiles, and DBSCAN groups the files
 ''' whose similarity reaches the criteria (DuplicateComparer.CompareSimilarFiles).
 ''' </summary>
+Namespace Global.BigramClustering
+
 Public Class ByteBigram
     Private ReadOnly mCounts As New Dictionary(Of Integer, Integer)
     Private ReadOnly mNorm As Double
@@ -160,3 +162,4 @@ Public Class DBSCANC
         End Get
     End Property
 End Class
+End Namespace

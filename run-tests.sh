@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds NoClone and its tests, then runs the tests under Mono (in Xvfb when there is no display).
+set -euo pipefail
+root="$(cd "$(dirname "$0")" && pwd)"
+dotnet build "$root/tests/NoClone.Tests.vbproj" -nologo -v q
+cd "$root/tests/bin/Debug"
+export MONO_IOMAP=all windir="$root/stubs"
+if [ -n "${DISPLAY:-}" ]; then mono NoClone.Tests.exe; else xvfb-run -a mono NoClone.Tests.exe; fi

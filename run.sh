@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds and starts NoClone under Mono (in Xvfb when there is no display). Arguments go to NoClone.
+set -euo pipefail
+root="$(cd "$(dirname "$0")" && pwd)"
+dotnet build "$root/src/NoClone.vbproj" -nologo -v q
+cd "$root/src/bin/Debug"
+export MONO_IOMAP=all windir="$root/stubs"
+if [ -n "${DISPLAY:-}" ]; then mono NoClone.exe "$@"; else xvfb-run -a -s "-screen 0 1280x900x24" mono NoClone.exe "$@"; fi
