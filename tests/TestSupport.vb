@@ -32,3 +32,33 @@ Public Module TestSupport
         Return Nothing
     End Function
 End Module
+
+Public Module ScanSupport
+
+    ''' <summary>Search arguments as MainForm.OnSearch builds them for one folder with sub-folders.</summary>
+    Public Function ArgsFor(ByVal folder As String) As SearchEngine.SearchArgs
+        Dim args As New SearchEngine.SearchArgs
+        Dim p As SearchEngine.SearchPath
+        p.Path = folder & "\*.*"
+        p.Subfolder = True
+        p.SearchMaster = True
+        p.SourceType = SearchEngine.enumSourceType.FileSystem
+        args.PathList = New SearchEngine.SearchPath() {p}
+        args.MinSize = -1
+        args.MaxSize = Int32.MaxValue
+        args.ExclFolders = New String() {}
+        args.SameFileContent = True
+        args.SameFileSize = True
+        args.SameFileExt = True
+        args.Similarity = 80
+        Return args
+    End Function
+
+    ''' <summary>Runs a scan as MainForm's worker does (SearchSession.DoSearch) on the working database.</summary>
+    Public Sub Scan(ByVal args As SearchEngine.SearchArgs)
+        MainLib.gSearchDB.SaveCriteria(args)
+        Dim worker As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        Dim session As New SearchSession()
+        session.DoSearch(worker, New ComponentModel.DoWorkEventArgs(args))
+    End Sub
+End Module

@@ -180,6 +180,61 @@ Namespace Global.System.Data.OleDb
             If pending.ContainsKey(0) Then toks.Add(New Token(Kind.Word, " LIMIT " & pending(0)))
         End Sub
 
+        Private Shared ReadOnly NotNames As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "as", "on", "and", "or", "not", "join", "inner", "left", "right", "outer", "is", "null", "in", "like"}
+        Private Shared ReadOnly EndOfFrom As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "where", "group", "order", "having", "union", "set", "select"}
+
+        ''' <summary>
+        ''' Jet finds a column named alias.column through a derived table even when that alias is
+        ''' only defined inside it; SQLite does not. A qualifier that names no table or alias of
+        ''' its own query or an enclosing one is dropped.
+        ''' </summary>
+        Private Shared Sub DropUnknownQualifiers(ByVal toks As List(Of Token))
+            Dim parent As New List(Of Integer) From {-1}
+            Dim names As New List(Of HashSet(Of String)) From {New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)}
+            Dim inFrom As New List(Of Boolean) From {False}
+            Dim scopeOf(toks.Count - 1) As Integer
+            Dim parens As New Stack(Of Boolean)
+            Dim cur As Integer = 0
+            For i As Integer = 0 To toks.Count - 1
+                Dim t As Token = toks(i)
+                Dim n As Integer = NextTok(toks, i)
+                If t.T = "(" Then
+                    Dim opens As Boolean = n < toks.Count AndAlso toks(n).Is_("select")
+                    parens.Push(opens)
+                    If opens Then
+                        parent.Add(cur)
+                        names.Add(New HashSet(Of String)(StringComparer.OrdinalIgnoreCase))
+                        inFrom.Add(False)
+                        cur = names.Count - 1
+                    End If
+                ElseIf t.T = ")" Then
+                    If parens.Count > 0 AndAlso parens.Pop() Then cur = parent(cur)
+                ElseIf t.Is_("from") OrElse t.Is_("update") Then
+                    inFrom(cur) = True
+                ElseIf EndOfFrom.Contains(t.T) Then
+                    inFrom(cur) = False
+                ElseIf inFrom(cur) AndAlso (t.K = Kind.Word OrElse t.K = Kind.Bracket) AndAlso Not NotNames.Contains(t.T) AndAlso Not (n < toks.Count AndAlso toks(n).T = ".") Then
+                    names(cur).Add(t.T.Trim("["c, "]"c))
+                End If
+                scopeOf(i) = cur
+            Next
+            For i As Integer = 0 To toks.Count - 3
+                If toks(i).K <> Kind.Word OrElse toks(i + 1).T <> "." OrElse (i > 0 AndAlso toks(i - 1).T = ".") Then Continue For
+                Dim s As Integer = scopeOf(i)
+                Dim known As Boolean = False
+                While s >= 0 AndAlso Not known
+                    known = names(s).Contains(toks(i).T)
+                    s = parent(s)
+                End While
+                If Not known Then
+                    toks(i).T = ""
+                    toks(i + 1).T = ""
+                End If
+            Next
+        End Sub
+
         ''' <summary>Index of the first token at depth 0 from start that is the given word, or -1.</summary>
         Private Shared Function FindTop(ByVal toks As List(Of Token), ByVal word As String, ByVal start As Integer) As Integer
             Dim depth As Integer = 0
@@ -199,6 +254,7 @@ Namespace Global.System.Data.OleDb
             export = Nothing
             Dim toks As List(Of Token) = Tokenize(sql)
             Lexical(toks)
+            DropUnknownQualifiers(toks)
             Dim result As New List(Of String)
             Dim first As Integer = NextTok(toks, -1)
             If first >= toks.Count Then Return result

@@ -1,0 +1,52 @@
+''' <summary>The Jet database as SearchDB uses it, on files made for each test.</summary>
+Public Class SearchDBTests
+
+    Private ReadOnly Folder As String = NewFolder()
+    Private ReadOnly DB As SearchDB = NewDatabase()
+
+    Private Function Rows(ByVal t As DataTable, ByVal column As String) As List(Of String)
+        Dim r As New List(Of String)
+        For Each row As DataRow In t.Rows
+            r.Add(CStr(row(column)))
+        Next
+        r.Sort()
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub ScanGroupsFilesWithTheSameContent()
+        WriteFile(Folder, "a.txt", "same text")
+        WriteFile(Folder, "sub/b.txt", "same text")
+        WriteFile(Folder, "c.txt", "other text")
+        WriteFile(Folder, "d.dat", "same text")
+        Scan(ArgsFor(Folder))
+        Assert.Equal(1L, DB.GetDupeGroupCount())
+        Assert.Equal(2L, DB.GetUIResultCount())
+        Dim page As DataTable = DB.GetUIResult(0, 100)
+        Assert.Equal(New List(Of String) From {"a.txt", "b.txt"}, Rows(page, "FileName"))
+        Assert.Equal(GetType(Boolean), page.Columns("Marked").DataType)
+        Assert.Equal(9L, CLng(page.Rows(0)("FileSize")))
+    End Sub
+
+    <Fact>
+    Public Sub CriteriaAreSavedAndReadBack()
+        Dim args As SearchEngine.SearchArgs = ArgsFor(Folder)
+        args.SameFileName = True
+        args.SameFileContent = False
+        args.Similarity = 65
+        args.DateChoice = -1
+        args.StartDate = New Date(2024, 3, 5)
+        args.MaxSize = 500
+        DB.SaveCriteria(args)
+        Dim back As New SearchEngine.SearchArgs
+        DB.GetCriteria(back)
+        Assert.True(back.SameFileName)
+        Assert.False(back.SameFileContent)
+        Assert.True(back.SameFileSize)
+        Assert.Equal(65, back.Similarity)
+        Assert.Equal(New Date(2024, 3, 5), back.StartDate)
+        Assert.Equal(Nothing, back.EndDate)
+        Assert.Equal(500L, back.MaxSize)
+        Assert.Equal(Folder & "\*.*", back.PathList(0).Path)
+    End Sub
+End Class
