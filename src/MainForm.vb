@@ -1191,7 +1191,7 @@ Public Class MainForm
             Dim i As Integer
             If MainLib.gSearchDB.SrchArg.mEmailArg.Valid Then
                 If pnlResult.dgvResult.SelectedRows.Count > 0 Then
-                    Dim EntryIDs(pnlResult.dgvResult.SelectedRows.Count) As String
+                    Dim EntryIDs(pnlResult.dgvResult.SelectedRows.Count - 1) As String
                     For Each row As DataGridViewRow In pnlResult.dgvResult.SelectedRows
                         EntryIDs(i) = CType(row.Cells("EntryId").Value, String)
                         i += 1
@@ -1205,7 +1205,7 @@ Public Class MainForm
                 End If
             Else
                 If pnlResult.dgvResult.SelectedRows.Count > 0 Then
-                    Dim FileIDs(pnlResult.dgvResult.SelectedRows.Count) As String
+                    Dim FileIDs(pnlResult.dgvResult.SelectedRows.Count - 1) As String
                     Dim p As Integer
                     For Each row As DataGridViewRow In pnlResult.dgvResult.SelectedRows
                         FileIDs(p) = CType(row.Cells("FileId").Value, String)
