@@ -18,7 +18,7 @@ Public Class ExportHelper
                 ' "." & the file time.
                 AppPath = Now.ToFileTime
                 BackupPath = Path & "." & AppPath
-                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf("\") + 1) & "." & AppPath)
+                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "." & AppPath)
             End If
             Select Case ExportType
                 Case EnumExportType.CSV

@@ -3724,14 +3724,14 @@ Public Class SearchDB
                     ' table, so "D:\x\r.csv" gives DATABASE=D:\x and table [r.csv]. A choose
                     ' value of 1 writes a SheetResult sheet into the workbook at path; any
                     ' other value leaves the statement empty.
-                    SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf("\")) & "].[" & path.Substring(path.LastIndexOf("\") + 1) & "] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
+                    SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "].[" & path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
                 Case 1
                     SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Excel 8.0;DATABASE=" & path & "].[SheetResult] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
             End Select
         Else
             Select Case choose
                 Case 0
-                    SQLExport = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, g.DupeGroupID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf("\")) & "].[" & path.Substring(path.LastIndexOf("\") + 1) & "] from (Files f inner join Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID Order by g.DupeGroupID"
+                    SQLExport = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, g.DupeGroupID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "].[" & path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "] from (Files f inner join Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID Order by g.DupeGroupID"
                 Case 1
                     SQLExport = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, g.DupeGroupID into [Excel 8.0;DATABASE=" & path & "].[SheetResult] from (Files f inner join Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID Order by g.DupeGroupID"
             End Select

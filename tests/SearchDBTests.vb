@@ -49,4 +49,24 @@ Public Class SearchDBTests
         Assert.Equal(500L, back.MaxSize)
         Assert.Equal(Folder & "\*.*", back.PathList(0).Path)
     End Sub
+    <Fact>
+    Public Sub ResultIsExportedAsCsvAndExcel()
+        WriteFile(Folder, "a.txt", "same text")
+        WriteFile(Folder, "b.txt", "same text")
+        Scan(ArgsFor(Folder))
+        Dim csv As String = Path.Combine(Folder, "result.csv")
+        DB.ExportResult(csv, 0)
+        Dim lines() As String = File.ReadAllLines(csv)
+        Assert.Equal(3, lines.Length)
+        Assert.StartsWith("""Marked"",""FolderPath"",""FileName"",""FileSize""", lines(0))
+        Assert.Contains("""b.txt"",9,", lines(1) & lines(2))
+        Dim xls As String = Path.Combine(Folder, "result.xls")
+        DB.ExportResult(xls, 1)
+        Using fs As New FileStream(xls, FileMode.Open)
+            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheet("SheetResult")
+            Assert.Equal(2, sheet.LastRowNum)
+            Assert.Equal("FileName", sheet.GetRow(0).GetCell(2).StringCellValue)
+            Assert.Equal(9.0, sheet.GetRow(1).GetCell(3).NumericCellValue)
+        End Using
+    End Sub
 End Class

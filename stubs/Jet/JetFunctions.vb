@@ -1,5 +1,5 @@
 ' Part of the Jet stand-in (see OleDb.vb): Jet's own functions that SQLite lacks, under the
-' names JetSql.vb gives them.
+' names JetSql.vb gives them, and Jet's text and Excel export ISAMs (Excel through NPOI).
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -65,13 +65,57 @@ Namespace Global.System.Data.OleDb
         Friend Shared Function Write(ByVal export As JetSql.Export, ByVal rows As OleDbDataReader) As Integer
             Dim database As String = export.Isam.Substring(export.Isam.IndexOf("DATABASE=", StringComparison.OrdinalIgnoreCase) + 9).Replace("\", "/")
             If export.Isam.StartsWith("Text", StringComparison.OrdinalIgnoreCase) Then Return WriteText(IO.Path.Combine(database, export.Target), rows)
+            If export.Isam.StartsWith("Excel", StringComparison.OrdinalIgnoreCase) Then Return WriteExcel(database, export.Target, rows)
             Throw New NotSupportedException("Could not find installable ISAM: " & export.Isam)
+        End Function
+
+        ''' <summary>A sheet of an .xls workbook (written by NPOI): a header row, then one row a record.</summary>
+        Private Shared Function WriteExcel(ByVal path As String, ByVal sheetName As String, ByVal rows As OleDbDataReader) As Integer
+            Dim book As NPOI.HSSF.UserModel.HSSFWorkbook
+            If IO.File.Exists(path) Then
+                Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read)
+                    book = New NPOI.HSSF.UserModel.HSSFWorkbook(fs)
+                End Using
+                If book.GetSheet(sheetName) IsNot Nothing Then Throw New InvalidOperationException("Table '" & sheetName & "' already exists.")
+            Else
+                book = New NPOI.HSSF.UserModel.HSSFWorkbook()
+            End If
+            Dim sheet As NPOI.SS.UserModel.ISheet = book.CreateSheet(sheetName)
+            Dim dateStyle As NPOI.SS.UserModel.ICellStyle = book.CreateCellStyle()
+            dateStyle.DataFormat = book.CreateDataFormat().GetFormat("yyyy-mm-dd hh:mm:ss")
+            Dim header As NPOI.SS.UserModel.IRow = sheet.CreateRow(0)
+            For i As Integer = 0 To rows.FieldCount - 1
+                header.CreateCell(i).SetCellValue(rows.GetName(i))
+            Next
+            Dim n As Integer = 0
+            While rows.Read()
+                n += 1
+                Dim row As NPOI.SS.UserModel.IRow = sheet.CreateRow(n)
+                For i As Integer = 0 To rows.FieldCount - 1
+                    Dim v As Object = rows.GetValue(i)
+                    Dim cell As NPOI.SS.UserModel.ICell = row.CreateCell(i)
+                    If TypeOf v Is String Then
+                        cell.SetCellValue(CStr(v))
+                    ElseIf TypeOf v Is Boolean Then
+                        cell.SetCellValue(CBool(v))
+                    ElseIf TypeOf v Is Date Then
+                        cell.SetCellValue(CDate(v))
+                        cell.CellStyle = dateStyle
+                    ElseIf Not Convert.IsDBNull(v) Then
+                        cell.SetCellValue(Convert.ToDouble(v, Globalization.CultureInfo.InvariantCulture))
+                    End If
+                Next
+            End While
+            Using fs As New IO.FileStream(path, IO.FileMode.Create)
+                book.Write(fs)
+            End Using
+            Return n
         End Function
 
         ''' <summary>A header row of the column names, then one line a row; text in double quotes.</summary>
         Private Shared Function WriteText(ByVal path As String, ByVal rows As OleDbDataReader) As Integer
             Dim n As Integer = 0
-            Using w As New IO.StreamWriter(path, False, Text.Encoding.UTF8)
+            Using w As New IO.StreamWriter(path, False, New Text.UTF8Encoding(False))
                 Dim fields As New List(Of String)
                 For i As Integer = 0 To rows.FieldCount - 1
                     fields.Add("""" & rows.GetName(i) & """")
