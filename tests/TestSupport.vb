@@ -62,3 +62,36 @@ Public Module ScanSupport
         session.DoSearch(worker, New ComponentModel.DoWorkEventArgs(args))
     End Sub
 End Module
+
+Public Module PresetSupport
+    ''' <summary>
+    ''' The search arguments of a LstPredefined preset, as SearchPanel sets them: DlgDefine built
+    ''' for the preset fills SrchArg; the scan is not a post-scan.
+    ''' </summary>
+    Public Function PresetArgs(ByVal folder As String, ByVal preset As DlgDefine.DefineType) As SearchEngine.SearchArgs
+        Dim args As SearchEngine.SearchArgs = ArgsFor(folder)
+        Using d As New DlgDefine(preset, False)
+            d.ModifySearchArgs(args)
+        End Using
+        args.PostScan = False
+        If args.MaxSize = -1 Then args.MaxSize = Int32.MaxValue
+        Return args
+    End Function
+
+    ''' <summary>The duplicate groups of the result as "name,name" lines, sorted.</summary>
+    Public Function Groups(ByVal db As SearchDB) As List(Of String)
+        Dim byGroup As New SortedDictionary(Of Integer, List(Of String))
+        For Each row As DataRow In db.GetUIResult(0, 10000).Rows
+            Dim g As Integer = CInt(row("DupeGroupID"))
+            If Not byGroup.ContainsKey(g) Then byGroup(g) = New List(Of String)
+            byGroup(g).Add(CStr(row("FileName")))
+        Next
+        Dim r As New List(Of String)
+        For Each l As List(Of String) In byGroup.Values
+            l.Sort()
+            r.Add(String.Join(",", l))
+        Next
+        r.Sort()
+        Return r
+    End Function
+End Module

@@ -1,0 +1,86 @@
+''' <summary>
+''' The scan with each preset of the search panel (DlgDefine fills the arguments as SearchPanel
+''' has it do), on one folder holding each kind of duplicate.
+''' </summary>
+Public Class ScanTests
+
+    Private ReadOnly Folder As String = NewFolder()
+    Private ReadOnly DB As SearchDB = NewDatabase()
+
+    ''' <summary>An MP3 file: random sound bytes and an ID3v1.1 tag.</summary>
+    Private Sub WriteMp3(ByVal name As String, ByVal size As Integer, ByVal title As String, ByVal track As Byte)
+        Dim sound(size - 1) As Byte
+        Dim r As New Random(size)
+        r.NextBytes(sound)
+        Dim tag(127) As Byte
+        Text.Encoding.ASCII.GetBytes("TAG" & title.PadRight(30, ChrW(0)) & "Band".PadRight(30, ChrW(0)) & "Album".PadRight(30, ChrW(0)) & "1999").CopyTo(tag, 0)
+        tag(126) = track
+        tag(127) = 17
+        Dim bytes As New List(Of Byte)(sound)
+        bytes.AddRange(tag)
+        File.WriteAllBytes(Path.Combine(Folder, name), bytes.ToArray())
+    End Sub
+
+    Public Sub New()
+        Dim body As String = String.Concat(Enumerable.Repeat("The quick brown fox jumps over the lazy dog. ", 40))
+        WriteFile(Folder, "docs/report.txt", body)
+        WriteFile(Folder, "docs/report copy.doc", body)
+        WriteFile(Folder, "other/report.txt", body)
+        WriteFile(Folder, "docs/notes.txt", "notes one")
+        WriteFile(Folder, "other/notes.txt", "other notes entirely")
+        WriteFile(Folder, "docs/.hidden.txt", body)
+        WriteFile(Folder, "excluded/report.txt", body)
+        Dim words As New Text.StringBuilder
+        Dim r As New Random(3)
+        For i As Integer = 1 To 800
+            words.Append({"alpha", "beta", "gamma", "delta", "omega", "sigma"}(r.Next(6))).Append(" ")
+        Next
+        WriteFile(Folder, "docs/draft1.txt", words.ToString())
+        WriteFile(Folder, "docs/draft2.txt", words.ToString(0, words.Length - 40) & "and a small change at the end")
+        Directory.CreateDirectory(Path.Combine(Folder, "music"))
+        WriteMp3("music/song.mp3", 3000, "Song", 3)
+        WriteMp3("music/song (2).mp3", 3100, "Song", 3)
+        WriteMp3("music/other.mp3", 2900, "Other", 4)
+    End Sub
+
+    Private Function ScanWith(ByVal preset As DlgDefine.DefineType) As List(Of String)
+        Dim args As SearchEngine.SearchArgs = PresetArgs(Folder, preset)
+        args.ExclFolders = New String() {Path.Combine(Folder, "excluded").ToLower() & "\*.*"}
+        Scan(args)
+        Return Groups(DB)
+    End Function
+
+    <Fact>
+    Public Sub ExactDuplicatesHaveTheSameContentAndExtension()
+        ' Not the .doc copy (other extension), the hidden file or the excluded folder.
+        Assert.Equal(New List(Of String) From {"report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.ExactDupesFiles))
+    End Sub
+
+    <Fact>
+    Public Sub SameNameFindsNamesWhateverTheContent()
+        Assert.Equal(New List(Of String) From {"notes.txt,notes.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SameNameExactDupeFiles))
+    End Sub
+
+    <Fact>
+    Public Sub Mp3SongsWithTheSameTags()
+        Assert.Equal(New List(Of String) From {"song (2).mp3,song.mp3"}, ScanWith(DlgDefine.DefineType.DuplicateMP3))
+    End Sub
+
+    <Fact>
+    Public Sub SimilarContentGroupsNearlyEqualFiles()
+        Assert.Equal(New List(Of String) From {"draft1.txt,draft2.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
+    End Sub
+
+    <Fact>
+    Public Sub SizePresetsLeaveOutSmallAndNonEmptyFiles()
+        Assert.Empty(ScanWith(DlgDefine.DefineType.LargeDupeFiles))
+        Assert.Empty(ScanWith(DlgDefine.DefineType.ZeroSizeFile))
+    End Sub
+
+    <Fact>
+    Public Sub HardLinksAreOneFileNotDuplicates()
+        File.WriteAllText(Path.Combine(Folder, "docs/linked.bin"), "linked data")
+        Assert.Equal(0, Mono.Unix.Native.Syscall.link(Path.Combine(Folder, "docs/linked.bin"), Path.Combine(Folder, "docs/linked-hard.bin")))
+        Assert.DoesNotContain("linked-hard.bin,linked.bin", ScanWith(DlgDefine.DefineType.ExactDupesFiles))
+    End Sub
+End Class
