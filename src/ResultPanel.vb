@@ -361,7 +361,7 @@ Public Class ResultPanel
     Public Event OnOpenMail(ByVal EntryID As String)
     Public Event onColumnSort(ByVal Column As String)
 
-    Private Sub dgvResult_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvResult.CellMouseClick
+    Private Sub dgvResult_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvResult.CellMouseClick, dgvResult.ColumnHeaderMouseClick
         If e.Button = Windows.Forms.MouseButtons.Right And e.RowIndex >= 0 Then
             If MainLib.gSearchDB.SrchArg.mEmailArg.Valid = False Then
                 ' Path and file name are read from cache columns 1 and 2. Changing the column
@@ -378,7 +378,8 @@ Public Class ResultPanel
             End If
         End If
 
-        ' A RowIndex below zero means the column header was clicked.
+        ' A RowIndex below zero means the column header was clicked. Mono raises only
+        ' ColumnHeaderMouseClick for a header, so this handler takes both events.
         If e.Button = Windows.Forms.MouseButtons.Left And e.RowIndex < 0 And e.ColumnIndex >= 0 Then
             RaiseEvent onColumnSort(dgvResult.Columns(e.ColumnIndex).Tag)
         End If
