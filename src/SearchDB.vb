@@ -2477,7 +2477,7 @@ Public Class SearchDB
         ' Also stores the result in mFilter. Sizes are in kilobytes, so MinFileSize 5 gives
         ' "FileSize>=5120", and -1 skips that bound.
         Dim SQL As String
-        Dim Total
+        Dim Total As Integer
 
         Dim Where(9) As String
         Dim US As System.Globalization.CultureInfo

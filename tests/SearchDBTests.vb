@@ -69,4 +69,22 @@ Public Class SearchDBTests
             Assert.Equal(9.0, sheet.GetRow(1).GetCell(3).NumericCellValue)
         End Using
     End Sub
+    <Fact>
+    Public Sub FilterNarrowsTheViewBySizeAndDate()
+        File.SetLastWriteTime(WriteFile(Folder, "old/a.txt", "small"), New Date(2020, 1, 1))
+        File.SetLastWriteTime(WriteFile(Folder, "old/b.txt", "small"), New Date(2020, 1, 1))
+        WriteFile(Folder, "big/a.txt", New String("x"c, 3000))
+        WriteFile(Folder, "big/b.txt", New String("x"c, 3000))
+        Scan(ArgsFor(Folder))
+        Assert.Equal(4L, DB.GetUIResultCount())
+        Dim filter As New SearchDB.FilterCriteria With {.MinFileSize = 2, .MaxFileSize = -1}
+        DB.FilterExpression = DB.BuildFilterExpress(filter)
+        DB.ClearPaging()
+        Assert.Equal(2L, DB.GetUIResultCount())
+        filter = New SearchDB.FilterCriteria With {.MinFileSize = -1, .MaxFileSize = -1, .ToDate = New Date(2021, 1, 1)}
+        DB.FilterExpression = DB.BuildFilterExpress(filter)
+        DB.ClearPaging()
+        Assert.Equal(New List(Of String) From {"a.txt", "b.txt"}, Rows(DB.GetUIResult(0, 100), "FileName"))
+        Assert.Equal(1L, DB.GetDupeGroupCount())
+    End Sub
 End Class
