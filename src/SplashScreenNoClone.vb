@@ -16,4 +16,14 @@ Public Class SplashScreenNoClone
         lblTitle.Dock = DockStyle.Fill
         Me.Controls.Add(lblTitle)
     End Sub
+
+    ''' <summary>
+    ''' The splash lives on a worker thread that runs no message loop, so closing it also takes
+    ''' the window down at once rather than leaving that to a loop that never comes.
+    ''' </summary>
+    Public Shadows Sub Close()
+        Hide()
+        Dispose()
+        Application.DoEvents()
+    End Sub
 End Class
