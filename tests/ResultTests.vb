@@ -29,6 +29,10 @@ Public Class ResultTests
             DB.SortColumn = "FileName"
             panel.ShowResult(DB, True)
             Assert.Equal("b.txt", panel.dgvResult.Rows(3).Cells("FileName").Value)
+            ' Ticking a row's box marks that file.
+            panel.dgvResult.Rows(3).Cells("Marked").Value = True
+            Assert.Equal(New String() {Path.Combine(Folder, "b.txt"), Nothing}, DB.GetMarkedFiles())
+            Assert.Equal(True, panel.dgvResult.Rows(3).Cells("Marked").Value)
         End Using
     End Sub
 
