@@ -1,0 +1,89 @@
+Imports Mono.Unix.Native
+
+''' <summary>Save space, move and copy on marked duplicates, through FileAction and SearchDB.</summary>
+Public Class FileActionTests
+
+    Private ReadOnly Folder As String = NewFolder()
+    Private ReadOnly DB As SearchDB = NewDatabase()
+    Private ReadOnly Worker As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+    Private ReadOnly Action As FileAction
+    Private ReadOnly Tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private TotalNumFile As Integer
+    Private TotalSize As Long
+
+    ''' <summary>Two groups, each with its newer copy in a folder of its own; the newer copies are marked.</summary>
+    Public Sub New()
+        File.SetLastWriteTime(WriteFile(Folder, "keep/a" & Tag & ".txt", "first text"), New Date(2020, 1, 1))
+        WriteFile(Folder, "dupes/a" & Tag & ".txt", "first text")
+        File.SetLastWriteTime(WriteFile(Folder, "keep/b" & Tag & ".txt", "second text"), New Date(2020, 1, 1))
+        WriteFile(Folder, "dupes2/b" & Tag & ".txt", "second text")
+        Scan(ArgsFor(Folder))
+        DB.Mark(True, SearchDB.enumMarkDate.Newer, SearchDB.enumMarkFileNameLength.Unspecified, SearchDB.enumMarkSize.Unspecified, False, "", False)
+        Action = New FileAction(DB)
+    End Sub
+
+    Private Function Links(ByVal path As String) As Long
+        Dim st As Mono.Unix.Native.Stat
+        Syscall.stat(path, st)
+        Return CLng(st.st_nlink)
+    End Function
+
+    <Fact>
+    Public Sub DeleteToTheTrashRemovesFilesRowsAndEmptyFolders()
+        Action.DeleteFiles(FileIO.RecycleOption.SendToRecycleBin, True, Worker, False, TotalNumFile, TotalSize)
+        Assert.Equal(2, TotalNumFile)
+        Assert.Equal(21L, TotalSize)
+        Dim trash As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Trash")
+        Assert.Equal("first text", File.ReadAllText(Path.Combine(trash, "files", "a" & Tag & ".txt")))
+        Assert.Contains("Path=" & Path.Combine(Folder, "dupes", "a" & Tag & ".txt"), File.ReadAllText(Path.Combine(trash, "info", "a" & Tag & ".txt.trashinfo")))
+        Assert.False(Directory.Exists(Path.Combine(Folder, "dupes")))
+        Assert.True(File.Exists(Path.Combine(Folder, "keep", "a" & Tag & ".txt")))
+        Assert.Equal(0L, DB.GetUIResultCount())
+    End Sub
+
+    <Fact>
+    Public Sub DeletePermanentlyLeavesNoCopy()
+        Action.DeleteFiles(FileIO.RecycleOption.DeletePermanently, False, Worker, False, TotalNumFile, TotalSize)
+        Assert.False(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
+        Assert.True(Directory.Exists(Path.Combine(Folder, "dupes")))
+        Assert.Equal(0L, DB.GetNumberOfMarkedFile())
+    End Sub
+
+    <Fact>
+    Public Sub HardLinkReplaceLeavesOneFileWithTwoLinks()
+        Action.ReplaceByHardLink(Worker, TotalNumFile, TotalSize)
+        Dim kept As String = Path.Combine(Folder, "keep", "a" & Tag & ".txt")
+        Dim replaced As String = Path.Combine(Folder, "dupes", "a" & Tag & ".txt")
+        Assert.Equal(2L, Links(kept))
+        Assert.Equal(2L, Links(replaced))
+        Assert.Equal("first text", File.ReadAllText(replaced))
+    End Sub
+
+    <Fact>
+    Public Sub ShortcutReplaceLeavesALinkToTheKeptCopy()
+        Action.ReplaceByShortCut(Worker, FileIO.RecycleOption.DeletePermanently, TotalNumFile, TotalSize)
+        Dim link As String = Path.Combine(Folder, "dupes", "a" & Tag & ".lnk")
+        Assert.False(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
+        Assert.Equal("first text", File.ReadAllText(link))
+        Assert.Equal(2, TotalNumFile)
+    End Sub
+
+    <Fact>
+    Public Sub MoveKeepsTheStructureAndRenamesOnAClash()
+        Dim dest As String = NewFolder()
+        WriteFile(dest, "a" & Tag & ".txt", "already there")
+        Action.MoveFiles(dest, False, False, Worker, False)
+        Assert.Equal("first text", File.ReadAllText(Path.Combine(dest, "Copy of a" & Tag & ".txt")))
+        Assert.False(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
+    End Sub
+
+    <Fact>
+    Public Sub CopyWithStructureLeavesTheOriginals()
+        Dim dest As String = NewFolder()
+        Action.CopyFiles(dest, True, Worker)
+        Dim copies As String() = Directory.GetFiles(dest, "*.txt", SearchOption.AllDirectories)
+        Assert.Equal(2, copies.Length)
+        Assert.Contains(copies, Function(c) c.EndsWith(Path.Combine("dupes2", "b" & Tag & ".txt")))
+        Assert.True(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
+    End Sub
+End Class
