@@ -418,9 +418,9 @@ Handles BackgroundWorker1.RunWorkerCompleted
 
         AppLogHelper.LogFileActionComplete()
 
-        ' Disposing the progress dialog closes it, which returns control from its ShowDialog in
-        ' OKButton_Click.
-        mdlgActionProgress.Dispose()
+        ' Closing the progress dialog returns control from its ShowDialog in OKButton_Click once
+        ' this handler ends. (Disposing it instead leaves Mono's modal loop running.)
+        mdlgActionProgress.Close()
 
         ' A zero count shows only a completion message and no space-saving report. Move and copy
         ' pass no totals to FileAction, so they never add to the count.
