@@ -3585,8 +3585,9 @@ Public Class SearchDB
         TableName(7) = "MP3item"
         TableName(8) = "DupeMails"
 
-        ' Deletes the rows of each table, and Paging is dropped afterwards. FilesDS is not
-        ' cleared.
+        ' Deletes the rows of each table, and Paging is dropped afterwards. Of FilesDS only the
+        ' duplicate rows are cleared, as in RemoveAllDupes: the batch writes send every row
+        ' still pending there, so an earlier search's groups would come back.
         For Each s As String In TableName
             sql = "Delete from " & s
             cmd = New OleDbCommand(sql, Conn)
@@ -3595,6 +3596,8 @@ Public Class SearchDB
         Next
 
         Conn.Close()
+        FilesDS.Tables("DupeGroups").Rows.Clear()
+        FilesDS.Tables("DupeMails").Rows.Clear()
 
         ClearPaging()
 

@@ -87,4 +87,18 @@ Public Class SearchDBTests
         Assert.Equal(New List(Of String) From {"a.txt", "b.txt"}, Rows(DB.GetUIResult(0, 100), "FileName"))
         Assert.Equal(1L, DB.GetDupeGroupCount())
     End Sub
+    <Fact>
+    Public Sub ASecondSearchCountsOnlyItsOwnGroups()
+        WriteFile(Folder, "one/a.txt", "first")
+        WriteFile(Folder, "one/b.txt", "first")
+        WriteFile(Folder, "one/c.txt", "second")
+        WriteFile(Folder, "one/d.txt", "second")
+        WriteFile(Folder, "two/e.txt", "third")
+        WriteFile(Folder, "two/f.txt", "third")
+        Scan(ArgsFor(Path.Combine(Folder, "one")))
+        Assert.Equal(2L, DB.GetDupeGroupCount())
+        Scan(ArgsFor(Path.Combine(Folder, "two")))
+        Assert.Equal(1L, DB.GetDupeGroupCount())
+        Assert.Equal(New List(Of String) From {"e.txt", "f.txt"}, Rows(DB.GetUIResult(0, 100), "FileName"))
+    End Sub
 End Class

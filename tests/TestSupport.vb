@@ -95,3 +95,14 @@ Public Module PresetSupport
         Return r
     End Function
 End Module
+
+Public Module PrivateSupport
+    ''' <summary>Runs a private member of the program as its menu or start-up handler does.</summary>
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    Public Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(target, value)
+    End Sub
+End Module

@@ -71,8 +71,7 @@ Namespace Global.System.Data.OleDb
                 Next
                 mFunctionsRegistered = True
             End If
-            If Not IO.File.Exists(DataSource) Then Throw New InvalidOperationException("Could not find file '" & DataSource & "'.")
-            Dim c As New SqliteConnection("Data Source=" & DataSource & ";Version=3;")
+            Dim c As New SqliteConnection("Data Source=" & FindFile(DataSource) & ";Version=3;FailIfMissing=True;")
             c.Open()
             Try
                 Using cmd As New SqliteCommand("PRAGMA busy_timeout = 30000; SELECT count(*) FROM sqlite_master", c)
@@ -84,6 +83,19 @@ Namespace Global.System.Data.OleDb
             End Try
             Inner = c
         End Sub
+
+        ''' <summary>The file as it is named on disk: Jet finds a file whatever the case of its name.</summary>
+        Private Shared Function FindFile(ByVal path As String) As String
+            Dim folder As String = IO.Path.GetDirectoryName(path)
+            If IO.Directory.Exists(folder) Then
+                Dim files() As String = IO.Directory.GetFiles(folder)
+                If Array.IndexOf(files, path) >= 0 Then Return path
+                For Each f As String In files
+                    If String.Equals(IO.Path.GetFileName(f), IO.Path.GetFileName(path), StringComparison.OrdinalIgnoreCase) Then Return f
+                Next
+            End If
+            Throw New InvalidOperationException("Could not find file '" & path & "'.")
+        End Function
 
         Public Overrides Sub Close()
             If Inner IsNot Nothing Then Inner.Dispose()
