@@ -97,6 +97,7 @@ Public Class SearchDBTests
         WriteFile(Folder, "two/f.txt", "third")
         Scan(ArgsFor(Path.Combine(Folder, "one")))
         Assert.Equal(2L, DB.GetDupeGroupCount())
+        Assert.Equal(4, DB.GetUIResult(0, 100).Rows.Count)
         Scan(ArgsFor(Path.Combine(Folder, "two")))
         Assert.Equal(1L, DB.GetDupeGroupCount())
         Assert.Equal(New List(Of String) From {"e.txt", "f.txt"}, Rows(DB.GetUIResult(0, 100), "FileName"))
