@@ -99,10 +99,28 @@ End Module
 Public Module PrivateSupport
     ''' <summary>Runs a private member of the program as its menu or start-up handler does.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+        Dim t As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
+        Return t.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).Invoke(If(TypeOf target Is Type, Nothing, target), args)
     End Function
 
     Public Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
         target.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(target, value)
+    End Sub
+End Module
+
+Public Module DialogSupport
+    ''' <summary>Answers the next modal dialog (a message box or a ShowDialog form) with the given result.</summary>
+    Public Sub AnswerNextDialog(ByVal answer As DialogResult)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       f.DialogResult = answer
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
     End Sub
 End Module

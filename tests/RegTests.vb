@@ -1,0 +1,57 @@
+''' <summary>Registration and the edition gates: the copy runs unregistered, in its trial.</summary>
+Public Class RegTests
+
+    <Fact>
+    Public Sub EveryKeyIsRefusedAndNothingIsSaved()
+        Using f As New RegForm
+            f.Show()
+            f.txtRegCode1.Text = "Ann Example"
+            f.txtRegCode2.Text = "ABCDE-12345-FGHIJ"
+            AnswerNextDialog(DialogResult.OK)
+            CallPrivate(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal("", GetSetting(My.Application.Info.Title, "Reg", "RegCode", ""))
+        Dim reg As New CRegCode
+        Assert.False(reg.isValRegCode("Ann Example", "ABCDE-12345-FGHIJ"))
+        Assert.Equal(CRegCode.enumRegType.rtNotReg, reg.GetRegType())
+        Assert.False(reg.isRegistered)
+    End Sub
+
+    <Fact>
+    Public Sub TrialCapsFileActionsAfterTheBuyPrompt()
+        Assert.Equal(-1, RegHelper.CheckFileActionLimit(30))
+        AnswerNextDialog(DialogResult.No)
+        Assert.Equal(30, RegHelper.CheckFileActionLimit(31))
+        Assert.Equal(-1, RegHelper.CheckFileActionLimitNTFSLink(15))
+        AnswerNextDialog(DialogResult.No)
+        Assert.Equal(15, RegHelper.CheckFileActionLimitNTFSLink(16))
+    End Sub
+
+    <Fact>
+    Public Sub HomeEditionLimitsNetworkPaths()
+        Assert.Equal(RegHelper.FinalEdition.Enterprise, RegHelper.GetEdition())
+        NoClone.My.MySettings.Default.Edition = "H"
+        Try
+            Assert.Equal(RegHelper.FinalEdition.Home, RegHelper.GetEdition())
+            Assert.True(RegHelper.CheckNetworkPathCount(2))
+            AnswerNextDialog(DialogResult.No)
+            Assert.False(RegHelper.CheckNetworkPathCount(3))
+        Finally
+            NoClone.My.MySettings.Default.Edition = "E"
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BuyUrlFollowsTheVendorOfTheIniFile()
+        Dim ini As String = Path.Combine(Application.StartupPath, "NoClone.ini")
+        Try
+            Assert.Equal(NoClone.My.Resources.Resources.IDR_MY_BUY_URL, CallPrivate(GetType(RegHelper), "GetBuyURL"))
+            File.WriteAllText(ini, "[Main]" & vbLf & "Ref=BlueSquad" & vbLf & "Lang=FRA" & vbLf)
+            Assert.Equal(NoClone.My.Resources.Resources.IDR_BLUESQUAD_URL.Replace("lang", "fra"), CallPrivate(GetType(RegHelper), "GetBuyURL"))
+            File.WriteAllText(ini, "[Main]" & vbLf & "Ref=other" & vbLf)
+            Assert.Equal(NoClone.My.Resources.Resources.IDR_BUY_PREFIX_URL & "other", CallPrivate(GetType(RegHelper), "GetBuyURL"))
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+End Class
