@@ -5,4 +5,4 @@ root="$(cd "$(dirname "$0")" && pwd)"
 dotnet build "$root/tests/NoClone.Tests.vbproj" -nologo -v q
 cd "$root/tests/bin/Debug"
 export MONO_IOMAP=all windir="$root/stubs"
-if [ -n "${DISPLAY:-}" ]; then mono NoClone.Tests.exe; else xvfb-run -a mono NoClone.Tests.exe; fi
+if [ -n "${DISPLAY:-}" ]; then mono NoClone.Tests.exe; else xvfb-run -a -s "-screen 0 1280x1024x24" mono NoClone.Tests.exe; fi

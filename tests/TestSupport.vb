@@ -109,12 +109,12 @@ Public Module PrivateSupport
 End Module
 
 Public Module DialogSupport
-    ''' <summary>Answers the next modal dialog (a message box or a ShowDialog form) with the given result.</summary>
+    ''' <summary>Answers the next modal dialog of this thread (a message box or a ShowDialog form).</summary>
     Public Sub AnswerNextDialog(ByVal answer As DialogResult)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
+                                   If f.Modal AndAlso Not f.InvokeRequired Then
                                        t.Stop()
                                        f.DialogResult = answer
                                        Exit For

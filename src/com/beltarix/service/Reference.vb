@@ -209,22 +209,22 @@ Namespace com.beltarix.service
         End Sub
 
         '''<remarks/>
-        <System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestNamespace:="http://service.beltarix.com", ResponseNamespace:="http://service.beltarix.com")>  _
-        Public Function addSubscriberByEmail(ByVal loginEmail As String, ByVal loginPassword As String, ByVal email As String, ByVal subscription As String, ByVal doubleOptIn As DoubleOptIn) As <System.Xml.Serialization.SoapElementAttribute("addSubscriberByEmailReturn")> Boolean
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://service.beltarix.com/addSubscriberByEmail", RequestNamespace:="http://service.beltarix.com", ResponseNamespace:="http://service.beltarix.com", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function addSubscriberByEmail(ByVal loginEmail As String, ByVal loginPassword As String, ByVal email As String, ByVal subscription As String, ByVal doubleOptIn As DoubleOptIn) As Boolean
             Dim results() As Object = Me.Invoke("addSubscriberByEmail", New Object() {loginEmail, loginPassword, email, subscription, doubleOptIn})
             Return CType(results(0),Boolean)
         End Function
     End Class
 
     '''<remarks/>
-    <System.Xml.Serialization.SoapTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
     Public Enum DoubleOptIn
         [On]
         Off
     End Enum
 
     '''<remarks/>
-    <System.Xml.Serialization.SoapTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://service.beltarix.com")>  _
     Public Class CampaignStatus
     End Class
 End Namespace
