@@ -4,10 +4,11 @@
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 dotnet build "$root/src/NoClone.vbproj" -nologo -v q
+dotnet build "$root/stubs/Notepad/Notepad.vbproj" -nologo -v q
 dotnet build "$root/stubs/WebServer/NoCloneServer.vbproj" -nologo -v q
 mono "$root/stubs/WebServer/bin/Debug/NoCloneServer.exe" --port 8731 &
 server=$!
 trap 'kill $server' EXIT
 cd "$root/src/bin/Debug"
-export MONO_IOMAP=all windir="$root/stubs"
+export MONO_IOMAP=all windir="$root/stubs/Notepad/bin"
 if [ -n "${DISPLAY:-}" ]; then mono NoClone.exe "$@"; else xvfb-run -a -s "-screen 0 1280x900x24" mono NoClone.exe "$@"; fi
