@@ -110,13 +110,14 @@ End Module
 
 Public Module DialogSupport
     ''' <summary>Answers the next modal dialog of this thread (a message box or a ShowDialog form).</summary>
-    Public Sub AnswerNextDialog(ByVal answer As DialogResult)
+    Public Sub AnswerNextDialog(ByVal answer As DialogResult, Optional ByVal act As Action(Of Form) = Nothing)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso Not f.InvokeRequired Then
+                                   If f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired Then
                                        t.Stop()
-                                       f.DialogResult = answer
+                                       If act IsNot Nothing Then act(f)
+                                       If f.Visible Then f.DialogResult = answer
                                        Exit For
                                    End If
                                Next
