@@ -44,6 +44,7 @@ Public Class SessionTests
     ''' <summary>The total of marked files that Search session > Statistics shows.</summary>
     Private Function MarksInDialog() As Integer
         Using d As New DlgStat
+            d.Show()
             Dim list As ListView = FindControl(Of ListView)(d)
             Return CInt(list.Items(4).SubItems(1).Text)
         End Using

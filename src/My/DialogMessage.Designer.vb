@@ -36,18 +36,6 @@ Namespace My.Resources
             End Set
         End Property
 
-        Friend ReadOnly Property AF_Title() As String
-            Get
-                Return ResourceManager.GetString("AF_Title", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Common_Cancel() As String
-            Get
-                Return ResourceManager.GetString("Common_Cancel", resourceCulture)
-            End Get
-        End Property
-
         Friend ReadOnly Property Common_Help() As String
             Get
                 Return ResourceManager.GetString("Common_Help", resourceCulture)
@@ -204,36 +192,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property DO_AskConfirmQuit() As String
-            Get
-                Return ResourceManager.GetString("DO_AskConfirmQuit", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DO_Language() As String
-            Get
-                Return ResourceManager.GetString("DO_Language", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DO_ShowReports() As String
-            Get
-                Return ResourceManager.GetString("DO_ShowReports", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DO_StoreSearchCriteria() As String
-            Get
-                Return ResourceManager.GetString("DO_StoreSearchCriteria", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DO_Title() As String
-            Get
-                Return ResourceManager.GetString("DO_Title", resourceCulture)
-            End Get
-        End Property
-
         Friend ReadOnly Property DS_NumOfDupe() As String
             Get
                 Return ResourceManager.GetString("DS_NumOfDupe", resourceCulture)
@@ -261,24 +219,6 @@ Namespace My.Resources
         Friend ReadOnly Property DS_SizeOfRemove() As String
             Get
                 Return ResourceManager.GetString("DS_SizeOfRemove", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DS_ThisMonth() As String
-            Get
-                Return ResourceManager.GetString("DS_ThisMonth", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DS_Title() As String
-            Get
-                Return ResourceManager.GetString("DS_Title", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property DS_Total() As String
-            Get
-                Return ResourceManager.GetString("DS_Total", resourceCulture)
             End Get
         End Property
 
@@ -630,21 +570,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property QF_ConfirmQuit() As String
-            Get
-                Return ResourceManager.GetString("QF_ConfirmQuit", resourceCulture)
-            End Get
-        End Property
-
         Friend ReadOnly Property QF_ConfirmSubscription() As String
             Get
                 Return ResourceManager.GetString("QF_ConfirmSubscription", resourceCulture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property QF_DontAskAgain() As String
-            Get
-                Return ResourceManager.GetString("QF_DontAskAgain", resourceCulture)
             End Get
         End Property
 
