@@ -314,6 +314,7 @@ Public Class SearchPanel
         ' target list is not counted here.
         If (txtPath.Text = "" And Me.lstPath.Items.Count = 0) Then
             MsgBox(My.Resources.DialogMessage.SP_EmptyPath, MsgBoxStyle.Information)
+            BtnSearch.Enabled = True
             txtPath.Focus()
             Exit Sub
         End If
