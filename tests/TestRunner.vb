@@ -24,6 +24,10 @@ Public Module TestRunner
             End While
         End Using
         Console.WriteLine(String.Format("{0} passed, {1} failed", passed, failed))
-        Return If(failed = 0 AndAlso passed > 0, 0, 1)
+        ' The register dialog that each MainForm start leaves open on a worker thread can hang
+        ' Mono's shutdown, so the process ends at once with the result as its exit code.
+        Console.Out.Flush()
+        Mono.Unix.Native.Stdlib._Exit(If(failed = 0 AndAlso passed > 0, 0, 1))
+        Return 1
     End Function
 End Module
