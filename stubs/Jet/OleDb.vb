@@ -417,9 +417,11 @@ Namespace Global.System.Data.OleDb
                     t = r.GetFieldType(i)
                 End If
                 ' A computed column has no declared type: its values tell it.
-                Dim col As Integer = i
-                Dim first As Object() = mRows.Find(Function(v) Not Convert.IsDBNull(v(col)))
-                If t Is Nothing OrElse t Is GetType(Object) Then t = If(first Is Nothing, GetType(String), first(col).GetType())
+                If t Is Nothing OrElse t Is GetType(Object) Then
+                    Dim col As Integer = i
+                    Dim first As Object() = mRows.Find(Function(v) Not Convert.IsDBNull(v(col)))
+                    t = If(first Is Nothing, GetType(String), first(col).GetType())
+                End If
                 mTypes.Add(t)
             Next
         End Sub
