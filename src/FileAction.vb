@@ -264,7 +264,7 @@ Public Class FileAction 'Delete Files
                     ' applies to every later changed file.
                     If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
                         Dim fDlgModified As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, FilePath))
-                        FileDialogResult = fDlgModified.ShowDialog()
+                        FileDialogResult = OnUIThread(Function() fDlgModified.ShowDialog())
                     End If
                 Else
                     ' An unchanged file resets a single Yes or No to OK, so a one-time answer
@@ -356,7 +356,7 @@ Public Class FileAction 'Delete Files
                         bIsModified = False
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
                             Dim fDlgModified As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, FilePath))
-                            FileDialogResult = fDlgModified.ShowDialog()
+                            FileDialogResult = OnUIThread(Function() fDlgModified.ShowDialog())
                         End If
                     Else
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll Then
@@ -441,7 +441,7 @@ Public Class FileAction 'Delete Files
                         bIsModified = False
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
                             Dim fDlgModified As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, FilePath))
-                            FileDialogResult = fDlgModified.ShowDialog()
+                            FileDialogResult = OnUIThread(Function() fDlgModified.ShowDialog())
                         End If
                     Else
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll Then

@@ -33,6 +33,8 @@ Public Class MainForm
         ' strings for My.Settings.Language.
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(My.Settings.Language)
         InitializeComponent()
+        MainLib.gMainWindow = Me
+        MainLib.gUIContext = SynchronizationContext.Current
         InitControls()
     End Sub
 
@@ -168,7 +170,7 @@ Public Class MainForm
                     ' With RemindNoConn False, a missing network is passed over silently.
                     ' Answering No to this prompt turns further reminders off.
                     If My.Settings.RemindNoConn() Then
-                        If MsgBox(My.Resources.DialogMessage.MF_NoNetwork, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "NoClone 4 Auto Update") = MsgBoxResult.Yes Then
+                        If OnUIThread(Function() MsgBox(My.Resources.DialogMessage.MF_NoNetwork, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "NoClone 4 Auto Update")) = MsgBoxResult.Yes Then
                             My.Settings.RemindNoConn = True
                         Else
                             My.Settings.RemindNoConn = False
@@ -188,7 +190,7 @@ Public Class MainForm
                         msg = String.Format(My.Resources.DialogMessage.VC_Update, vbCrLf, svc.GetUpdateDetail(CurrentVersion))
                     End If
                     dlgUpdate.Close()
-                    If MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.MsgBoxSetForeground) = MsgBoxResult.Yes Then
+                    If OnUIThread(Function() MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.MsgBoxSetForeground)) = MsgBoxResult.Yes Then
                         My.Settings.LastCheckUpdate = Now
                         Dim Url As String
                         Url = IIf(My.Settings.Edition = "H", "http://download.example/noclone-home.exe", "http://download.example/noclone-enterprise.exe")
@@ -906,11 +908,10 @@ Public Class MainForm
 
     Private Sub BGWorkSplashScreen_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGWorkSplashScreen.DoWork
         Dim splash As New SplashScreenNoClone
-        splash.Show()
-        splash.Refresh()
-        ' The splash stays on the worker thread for a fixed 2000 ms, however long loading takes.
+        gUIContext.Send(Sub(State) splash.Show(), Nothing)
+        ' The splash stays for a fixed 2000 ms, however long loading takes.
         Thread.Sleep(2000)
-        splash.Close()
+        gUIContext.Send(Sub(State) splash.Close(), Nothing)
     End Sub
 
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -21,6 +21,23 @@ Public Module MainLib
 
     Friend gUserSettings As UserSettings
     Friend gSrchSession As SearchSessionState
+    ''' <summary>The main window and its thread, where the dialogs of background work are shown.</summary>
+    Friend gMainWindow As Form
+    Friend gUIContext As Threading.SynchronizationContext
+
+    ''' <summary>
+    ''' Shows a dialog of background work on the main window's thread and returns its answer.
+    ''' Mono's modal loop disables the windows of every thread, so a dialog left in a worker's own
+    ''' loop can be disabled by a later dialog of the main thread and never be answered. (Mono's
+    ''' Invoke runs on the caller's thread while the window is still loading, so the thread's
+    ''' context is used.) With the main window gone, the dialog shows on the calling thread.
+    ''' </summary>
+    Friend Function OnUIThread(Of T)(ByVal Show As Func(Of T)) As T
+        If gMainWindow Is Nothing OrElse gMainWindow.IsDisposed OrElse gUIContext Is Threading.SynchronizationContext.Current Then Return Show()
+        Dim Result As T
+        gUIContext.Send(Sub(State) Result = Show(), Nothing)
+        Return Result
+    End Function
 
     ''' <summary>Size in bytes as a short text such as "1.5 MB".</summary>
     Public Function FormatFileSize(ByVal Size As Long) As String

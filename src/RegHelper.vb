@@ -50,7 +50,7 @@ Public Class RegHelper
         If GetEdition() = FinalEdition.Home Then CheckRunnableOS()
         If Not RegCode.isRegistered And Not My.Settings.IsFreeEdition Then 'Try to register
             Dim dlg As New RegForm
-            dlg.ShowDialog()
+            OnUIThread(Function() dlg.ShowDialog())
         End If
 
         ' The report is sent once. The flag is set only after InsertRegCode returns, so a failed
@@ -87,7 +87,7 @@ Public Class RegHelper
         ' IsTooMuchFiles is 0 or 1 and True converts to -1, so this bitwise And is non-zero only
         ' when over the cap and not the free edition.
         If IsTooMuchFiles And Not My.Settings.IsFreeEdition Then
-            If MsgBox(String.Format(My.Resources.DialogMessage.RH_DeleteLimit, TotalMarked, TrialLimitedFileAction, vbCrLf), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Limited trial") = MsgBoxResult.Yes Then
+            If OnUIThread(Function() MsgBox(String.Format(My.Resources.DialogMessage.RH_DeleteLimit, TotalMarked, TrialLimitedFileAction, vbCrLf), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Limited trial")) = MsgBoxResult.Yes Then
                 BuyOnline()
             End If
             Result = TrialLimitedFileAction
@@ -101,7 +101,7 @@ Public Class RegHelper
         Dim RegCode As New CRegCode
         Dim IsTooMuchFiles As Integer = CInt(IIf(RegCode.isRegistered Or TotalMarked <= GroupNTFSLimit, 0, 1))
         If IsTooMuchFiles And Not My.Settings.IsFreeEdition Then
-            If MsgBox(String.Format(My.Resources.DialogMessage.RH_GroupLimit, TotalMarked, GroupNTFSLimit, vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Limited trial") = MsgBoxResult.Yes Then
+            If OnUIThread(Function() MsgBox(String.Format(My.Resources.DialogMessage.RH_GroupLimit, TotalMarked, GroupNTFSLimit, vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Limited trial")) = MsgBoxResult.Yes Then
                 BuyOnline()
             End If
             Result = GroupNTFSLimit

@@ -6,12 +6,10 @@ Public Class SplashScreenNoClone
     End Sub
 
     ''' <summary>
-    ''' The splash lives on a worker thread that runs no message loop, so closing it also takes
-    ''' the window down at once rather than leaving that to a loop that never comes.
+    ''' Mono ignores Close on a form that another form's modal loop has disabled, as the register
+    ''' dialog does while the splash is up, so the splash is disposed, which takes the window down.
     ''' </summary>
     Public Shadows Sub Close()
-        Hide()
         Dispose()
-        Application.DoEvents()
     End Sub
 End Class

@@ -41,6 +41,44 @@ Public Class FileActionTests
         Assert.Equal(0L, DB.GetUIResultCount())
     End Sub
 
+    ''' <summary>Save space as FileActionForm runs it: on a background worker, with the main window up.</summary>
+    Private Sub SaveSpaceInBackground(ByVal ParamArray answers() As DialogResult)
+        Dim asked As List(Of Form) = AnswerDialogs(answers, Nothing, Sub() RunInBackground(Sub(w) Call New FileAction(MainLib.gSearchDB).DeleteFiles(FileIO.RecycleOption.DeletePermanently, False, w, False, TotalNumFile, TotalSize)))
+        Assert.Equal(answers.Length, asked.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TrialQuestionFromTheWorkerIsAnsweredAndThirtyFilesAreDeleted()
+        Using f As MainForm = StartMainWindow()
+            Dim many As String = NewFolder()
+            For i As Integer = 1 To 31
+                WriteFile(many, "a/" & i & ".txt", "copy " & i)
+                WriteFile(many, "b/" & i & ".txt", "copy " & i)
+            Next
+            Scan(ArgsFor(many))
+            MainLib.gSearchDB.MarkAllExceptOne()
+            ' "The trial acts on at most 30 files. Buy now?" No: the action goes on with 30.
+            SaveSpaceInBackground(DialogResult.No)
+            Assert.Equal(30, TotalNumFile)
+            Assert.Equal(32, Directory.GetFiles(many, "*", SearchOption.AllDirectories).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FileChangedSinceTheScanIsKeptWhenTheAnswerIsNo()
+        Using f As MainForm = StartMainWindow()
+            Scan(ArgsFor(Folder))
+            MainLib.gSearchDB.Mark(True, SearchDB.enumMarkDate.Newer, SearchDB.enumMarkFileNameLength.Unspecified, SearchDB.enumMarkSize.Unspecified, False, "", False)
+            Dim changed As String = Path.Combine(Folder, "dupes", "a" & Tag & ".txt")
+            File.SetLastWriteTime(changed, New Date(2021, 5, 5))
+            ' "The file has changed since the scan. Do you still want to process it?" No.
+            SaveSpaceInBackground(DialogResult.Abort)
+            Assert.True(File.Exists(changed))
+            Assert.False(File.Exists(Path.Combine(Folder, "dupes2", "b" & Tag & ".txt")))
+            Assert.Equal(1, TotalNumFile)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DeletePermanentlyLeavesNoCopy()
         Action.DeleteFiles(FileIO.RecycleOption.DeletePermanently, False, Worker, False, TotalNumFile, TotalSize)

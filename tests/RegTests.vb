@@ -7,8 +7,7 @@ Public Class RegTests
             f.Show()
             f.txtRegCode1.Text = "Ann Example"
             f.txtRegCode2.Text = "ABCDE-12345-FGHIJ"
-            AnswerNextDialog(DialogResult.OK)
-            CallPrivate(f, "cmdOK_Click", Nothing, EventArgs.Empty)
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(f, "cmdOK_Click", Nothing, EventArgs.Empty))
         End Using
         Assert.Equal("", GetSetting(My.Application.Info.Title, "Reg", "RegCode", ""))
         Dim reg As New CRegCode
@@ -18,13 +17,11 @@ Public Class RegTests
     End Sub
 
     <Fact>
-    Public Sub TrialCapsFileActionsAfterTheBuyPrompt()
-        Assert.Equal(-1, RegHelper.CheckFileActionLimit(30))
-        AnswerNextDialog(DialogResult.No)
-        Assert.Equal(30, RegHelper.CheckFileActionLimit(31))
+    Public Sub TrialCapsHardLinksAtFifteenGroupsAfterTheBuyPrompt()
         Assert.Equal(-1, RegHelper.CheckFileActionLimitNTFSLink(15))
-        AnswerNextDialog(DialogResult.No)
-        Assert.Equal(15, RegHelper.CheckFileActionLimitNTFSLink(16))
+        Dim cap As Integer
+        AnswerDialog(DialogResult.No, Sub() cap = RegHelper.CheckFileActionLimitNTFSLink(16))
+        Assert.Equal(15, cap)
     End Sub
 
     <Fact>
@@ -34,8 +31,9 @@ Public Class RegTests
         Try
             Assert.Equal(RegHelper.FinalEdition.Home, RegHelper.GetEdition())
             Assert.True(RegHelper.CheckNetworkPathCount(2))
-            AnswerNextDialog(DialogResult.No)
-            Assert.False(RegHelper.CheckNetworkPathCount(3))
+            Dim allowed As Boolean = True
+            AnswerDialog(DialogResult.No, Sub() allowed = RegHelper.CheckNetworkPathCount(3))
+            Assert.False(allowed)
         Finally
             NoClone.My.MySettings.Default.Edition = "E"
         End Try

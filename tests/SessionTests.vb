@@ -7,8 +7,7 @@ Public Class SessionTests
         WriteFile(folder, "a.txt", "same")
         WriteFile(folder, "b.txt", "same")
         Dim session As String = Path.Combine(folder, "session.mdb")
-        Using f As New MainForm()
-            f.Show()
+        Using f As MainForm = StartMainWindow()
             Dim args As SearchEngine.SearchArgs = ArgsFor(folder)
             args.SameFileName = False
             Scan(args)

@@ -109,19 +109,72 @@ Public Module PrivateSupport
 End Module
 
 Public Module DialogSupport
-    ''' <summary>Answers the next modal dialog of this thread (a message box or a ShowDialog form).</summary>
-    Public Sub AnswerNextDialog(ByVal answer As DialogResult, Optional ByVal act As Action(Of Form) = Nothing)
-        Dim t As New Timer With {.Interval = 200}
+    ''' <summary>
+    ''' Runs an action of the program and answers the modal dialogs that it shows on this thread,
+    ''' in turn: act (when given) on the first, then each its answer; any dialog past the answers
+    ''' gets Cancel, so a test ends rather than hangs on a dialog it did not expect. Returns the
+    ''' dialogs that came.
+    ''' </summary>
+    Public Function AnswerDialogs(ByVal answers() As DialogResult, ByVal act As Action(Of Form), ByVal run As Action) As List(Of Form)
+        Dim seen As New List(Of Form)
+        Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired Then
-                                       t.Stop()
-                                       If act IsNot Nothing Then act(f)
-                                       If f.Visible Then f.DialogResult = answer
+                                   If f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired AndAlso Not seen.Contains(f) Then
+                                       seen.Add(f)
+                                       If seen.Count = 1 AndAlso act IsNot Nothing Then act(f)
+                                       If f.Visible Then f.DialogResult = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
                                        Exit For
                                    End If
                                Next
                            End Sub
         t.Start()
+        Try
+            run()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>Runs an action that must show one modal dialog, and answers it.</summary>
+    Public Function AnswerDialog(ByVal answer As DialogResult, ByVal run As Action, Optional ByVal act As Action(Of Form) = Nothing) As Form
+        Return Assert.Single(AnswerDialogs({answer}, act, run))
+    End Function
+
+    ''' <summary>Lets this thread's windows work until the condition ends (30 seconds at most).</summary>
+    Public Sub PumpWhile(ByVal busy As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(30)
+        Do While busy() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.False(busy())
     End Sub
+
+    ''' <summary>Runs work on a background worker, as the program's forms do, until it ends.</summary>
+    Public Sub RunInBackground(ByVal work As Action(Of ComponentModel.BackgroundWorker))
+        Dim worker As New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        AddHandler worker.DoWork, Sub() work(worker)
+        worker.RunWorkerAsync()
+        PumpWhile(Function() worker.IsBusy)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the main window as the program does, gets past the register dialog as a user does
+    ''' (Try), and waits for the start-up work and the splash to end.
+    ''' </summary>
+    Public Function StartMainWindow() As MainForm
+        ' The update check has its own test; here it would depend on this machine's network.
+        NoClone.My.MySettings.Default.LastCheckUpdate = Now
+        Dim f As New MainForm
+        Dim reg As Form = AnswerDialog(DialogResult.Cancel,
+                                       Sub()
+                                           f.Show()
+                                           PumpWhile(Function() f.BGWorkerUpdate.IsBusy OrElse f.BGWorkSplashScreen.IsBusy)
+                                       End Sub,
+                                       Sub(d) If TypeOf d Is RegForm Then CType(d, RegForm).cmdTry.PerformClick())
+        Assert.IsType(Of RegForm)(reg)
+        Return f
+    End Function
 End Module

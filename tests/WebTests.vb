@@ -24,12 +24,11 @@ Public Class WebTests
         Using f As New MainForm
             NoClone.My.MySettings.Default.LastCheckUpdate = New Date(2000, 1, 1)
             ' "A new version is available ... download it now?" No: asked again tomorrow.
-            AnswerNextDialog(DialogResult.No)
-            f.CheckUpdate(False)
+            AnswerDialog(DialogResult.No, Sub() f.CheckUpdate(False))
             Assert.Equal(Now.AddDays(-13).Date, NoClone.My.MySettings.Default.LastCheckUpdate.Date)
             UseServer(8749)
             AppLogHelper.LogSearchStart()
-            f.CheckUpdate(False)
+            Assert.Empty(AnswerDialogs({}, Nothing, Sub() f.CheckUpdate(False)))
             Assert.Equal(1, AppLogHelper.GetNumOfError())
         End Using
     End Sub
@@ -38,12 +37,10 @@ Public Class WebTests
     Public Sub SubscribingRecordsAValidAddressOnly()
         Using box As New UCSubscritpionBox
             box.txtEmail.Text = "not an address"
-            AnswerNextDialog(DialogResult.OK)
-            CallPrivate(box, "btnSubscribe_Click", Nothing, EventArgs.Empty)
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(box, "btnSubscribe_Click", Nothing, EventArgs.Empty))
             Assert.False(File.Exists(Path.Combine(Data, "subscribers.txt")))
             box.txtEmail.Text = "joe@mail.example"
-            AnswerNextDialog(DialogResult.OK)
-            CallPrivate(box, "btnSubscribe_Click", Nothing, EventArgs.Empty)
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(box, "btnSubscribe_Click", Nothing, EventArgs.Empty))
             Assert.StartsWith("joe@mail.example", File.ReadAllText(Path.Combine(Data, "subscribers.txt")))
             Assert.True(NoClone.My.MySettings.Default.SuccessSubcribe)
         End Using
@@ -55,8 +52,7 @@ Public Class WebTests
             d.TxtYourName.Text = "Ann"
             d.TXTYourEmail.Text = "ann@mail.example"
             d.TextFriendEmail.Text = "bob@mail.example"
-            AnswerNextDialog(DialogResult.OK)
-            CallPrivate(d, "Btn_Send_Click", Nothing, EventArgs.Empty)
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(d, "Btn_Send_Click", Nothing, EventArgs.Empty))
             Assert.Empty(Directory.GetFiles(Path.Combine(Data, "outbox")))
         End Using
         Using d As New DlgTellFriend(3, "12 KB", "Scan for Duplicate files")
@@ -64,8 +60,7 @@ Public Class WebTests
             d.TXTYourEmail.Text = "ann@mail.example"
             d.TxtFriendName.Text = "Bob"
             d.TextFriendEmail.Text = "bob@mail.example"
-            AnswerNextDialog(DialogResult.OK)
-            CallPrivate(d, "Btn_Send_Click", Nothing, EventArgs.Empty)
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(d, "Btn_Send_Click", Nothing, EventArgs.Empty))
         End Using
         Dim mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(Data, "outbox"))(0))
         Assert.Contains("To: Bob <bob@mail.example>", mail)
