@@ -22,6 +22,18 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub SettingsLastFromOneRunToTheNext()
+        NoClone.My.MySettings.Default.UserName = "Ann"
+        ' What the program's shutdown runs (SaveMySettingsOnExit).
+        CallPrivate(GetType(NoClone.My.MySettings), "AutoSaveSettings", Nothing, EventArgs.Empty)
+        Dim nextRun As New NoClone.My.MySettings
+        Assert.Equal("Ann", nextRun.UserName)
+        ' Settings left at their defaults read back as those defaults.
+        Assert.Equal("E", nextRun.Edition)
+        Assert.Equal(NoClone.My.MySettings.Default.DBVersion, nextRun.DBVersion)
+    End Sub
+
+    <Fact>
     Public Sub DontShowAgainKeepsAWarningAway()
         Dim dontShow As Boolean = False
         AnswerDialog(DialogResult.OK, Sub() MyMsgBoxNSettings(dontShow, "Protected", "Title", frmMyMsgBox.enumIconType.icoTips),

@@ -19,8 +19,22 @@ Public Module TestRunner
                                   Console.WriteLine("FAIL " & info.TestDisplayName & ": " & info.ExceptionMessage & vbLf & info.ExceptionStackTrace)
                               End Sub
         runner.OnExecutionComplete = Sub(info) done.Set()
+        Dim current As String = ""
+        Dim lastProgress As Date = Now
+        runner.OnTestStarting = Sub(info)
+                                    current = info.TestDisplayName
+                                    lastProgress = Now
+                                End Sub
         runner.Start()
-        done.WaitOne()
+        ' A test left waiting, on a dialog that nothing answers say, must not hold the run: after
+        ' two minutes with no test started the run ends as failed.
+        Do Until done.WaitOne(1000)
+            If Now - lastProgress > TimeSpan.FromMinutes(2) Then
+                Console.WriteLine("HUNG " & current)
+                Console.Out.Flush()
+                Mono.Unix.Native.Stdlib._Exit(1)
+            End If
+        Loop
         Console.WriteLine(String.Format("{0} passed, {1} failed", passed, failed))
         Return If(failed = 0 AndAlso passed > 0, 0, 1)
     End Function

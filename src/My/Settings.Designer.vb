@@ -11,11 +11,48 @@ Namespace My
 
         Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings), MySettings)
 
+#Region "My.Settings Auto-Save Functionality"
+#If _MyType = "WindowsForms" Then
+        Private Shared addedHandler As Boolean
+
+        Private Shared addedHandlerLockObject As New Object
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
+        Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
+            If My.Application.SaveMySettingsOnExit Then
+                My.Settings.Save()
+            End If
+        End Sub
+#End If
+#End Region
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
+#If _MyType = "WindowsForms" Then
+                If Not addedHandler Then
+                    SyncLock addedHandlerLockObject
+                        If Not addedHandler Then
+                            AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                            addedHandler = True
+                        End If
+                    End SyncLock
+                End If
+#End If
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>
+        ''' Mono's settings provider writes a setting that still holds its default as an empty value,
+        ''' which reads back as empty text, so each value is first set to itself and so written out.
+        ''' (The defaults are not repeated in app.config either: there Mono saves no user setting.)
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each Value As Global.System.Configuration.SettingsPropertyValue In Me.PropertyValues
+                Value.PropertyValue = Value.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
 
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
