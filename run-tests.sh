@@ -6,6 +6,7 @@ set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 dotnet build "$root/tests/NoClone.Tests.vbproj" -nologo -v q
 dotnet build "$root/stubs/Notepad/Notepad.vbproj" -nologo -v q
+dotnet build "$root/stubs/Opener/Opener.vbproj" -nologo -v q
 run="$(mktemp -d)"
 trap 'rm -rf "$run"' EXIT
 cp -r "$root/tests/bin/Debug" "$run/bin"
@@ -13,4 +14,5 @@ mkdir "$run/home" "$run/tmp"
 cd "$run/bin"
 unset XDG_DATA_HOME XDG_CONFIG_HOME
 export HOME="$run/home" TMPDIR="$run/tmp" MONO_IOMAP=all windir="$root/stubs/Notepad/bin"
+export BROWSER="${BROWSER:-mono $root/stubs/Opener/bin/opener.exe %s}"
 if [ -n "${DISPLAY:-}" ]; then mono NoClone.Tests.exe; else xvfb-run -a -s "-screen 0 1280x1024x24" mono NoClone.Tests.exe; fi

@@ -34,6 +34,30 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub LogAndLinksAreHandedToTheDesktopsOpener()
+        ' xdg-open hands what no desktop program takes to BROWSER: here a script that notes it.
+        Dim folder As String = NewFolder()
+        Dim opened As String = Path.Combine(folder, "opened.txt")
+        Dim browser As String = WriteFile(folder, "browser", "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & opened & """" & vbLf)
+        Mono.Unix.Native.Syscall.chmod(browser, Mono.Unix.Native.FilePermissions.ACCESSPERMS)
+        Dim saved() As String = {Environment.GetEnvironmentVariable("BROWSER"), Environment.GetEnvironmentVariable("XDG_DATA_DIRS")}
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        Environment.SetEnvironmentVariable("XDG_DATA_DIRS", folder)
+        Try
+            ' Report panel > View log, and Buy Now > Buy online (which shows any failure).
+            AppLogHelper.OpenLogFile()
+            Assert.Empty(AnswerDialogs({}, Nothing, Sub() RegHelper.BuyOnline()))
+            PumpWhile(Function() Not File.Exists(opened) OrElse File.ReadAllLines(opened).Length < 2)
+        Finally
+            Environment.SetEnvironmentVariable("BROWSER", saved(0))
+            Environment.SetEnvironmentVariable("XDG_DATA_DIRS", saved(1))
+        End Try
+        Dim lines As String() = File.ReadAllLines(opened)
+        Assert.Contains(AppLogHelper.LogFile, lines)
+        Assert.Contains(lines, Function(l) l.EndsWith(NoClone.My.Resources.Resources.IDR_MY_BUY_URL))
+    End Sub
+
+    <Fact>
     Public Sub DontShowAgainKeepsAWarningAway()
         Dim dontShow As Boolean = False
         AnswerDialog(DialogResult.OK, Sub() MyMsgBoxNSettings(dontShow, "Protected", "Title", frmMyMsgBox.enumIconType.icoTips),
