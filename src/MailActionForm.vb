@@ -143,8 +143,10 @@ Public Class MailActionForm
         Dim lEntryID As String
         Dim lCount As Integer
         Dim lNMail As Integer
+        Dim lNonExistMailEntryID() As String
 
         lNMail = MailList.Rows.Count
+        ReDim lNonExistMailEntryID(lNMail - 1)
         lCount = 0
         For Each lMailRow In MailList.Rows
             lEntryID = lMailRow.Item("EntryID")
@@ -152,8 +154,12 @@ Public Class MailActionForm
             ' changed while the worker runs.
             mOLHelper.MoveMail(lEntryID, MoveEntryID)
             BGWMailAction.ReportProgress(CInt(lCount / lNMail * 100), "Moving entry: " & lEntryID)
+            lNonExistMailEntryID(lCount) = "'" & lEntryID & "'"
             lCount = lCount + 1
         Next
+        ' A moved mail has left the folder it was found in, so it leaves the result as a deleted
+        ' one does (and as moved files do).
+        gSearchDB.RemoveNonExistMail(lNonExistMailEntryID)
     End Sub
 
     Public Sub New(Optional ByVal MoveFile As Boolean = False)

@@ -889,6 +889,9 @@ Public Class MainForm
             ' object is kept.
             If Atstartup Or (gSearchDB Is Nothing) Then gSearchDB = New SearchDB(False)
             gSearchDB.GetCriteria(gSearchDB.SrchArg)
+            ' The loaded result starts unsorted, as a new search's does (SearchSession.DoSearch):
+            ' a file column kept from before would not be in a mail result.
+            If gSearchDB.SortColumn <> "" Then gSearchDB.SortColumn = ""
             mMainSearchPanel.FillPath(gSearchDB.SrchArg.PathList)
             gHaveScanned = True
             pnlResult.ShowResult(gSearchDB, True)

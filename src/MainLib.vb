@@ -62,9 +62,15 @@ Public Module MainLib
         MsgBox(Message & vbCrLf & "Error " & ErrNumber, MsgBoxStyle.Exclamation)
     End Sub
 
+    ''' <summary>True when the path lies on a network drive; here, on a network mount.</summary>
     Public Function IsNetworkDrive(ByVal Path As String) As Boolean
         Try
-            Return Path.StartsWith("\\") OrElse New IO.DriveInfo(IO.Path.GetPathRoot(Path)).DriveType = IO.DriveType.Network
+            Dim Full As String = IO.Path.GetFullPath(Path)
+            Dim Drive As IO.DriveInfo = Nothing
+            For Each d As IO.DriveInfo In IO.DriveInfo.GetDrives()
+                If Full.StartsWith(d.Name) AndAlso (Drive Is Nothing OrElse d.Name.Length > Drive.Name.Length) Then Drive = d
+            Next
+            Return Drive.DriveType = IO.DriveType.Network
         Catch
             Return False
         End Try

@@ -938,12 +938,12 @@ Public Class SearchDB
     Public Sub MarkMail(ByVal MarkArg As MarkMailArg)
 
         ' Conditions are ANDed, and when none is set nothing runs. This method only sets
-        ' marks; it never clears any.
+        ' marks, and only on mails of duplicate groups; it never clears any.
         Dim SQL As String
         Dim WhereSQL(4) As String
         Dim TotalWhere As Integer = 0
 
-        SQL = "update MailItems set Marked=true where {0}"
+        SQL = "update MailItems set Marked=true where EntryID in (select EntryID from DupeMails) and {0}"
 
         If MarkArg.Older Then
             WhereSQL(TotalWhere) = "EntryID in (select EntryId from OlderMail)"
@@ -2029,6 +2029,9 @@ Public Class SearchDB
             Total += 1
         End If
 
+        ' With no field enabled, the one criteria row stands for every mail, and the bodies
+        ' alone decide.
+        If Total = 0 Then DupCriteria(0) = "true" : Total = 1
         SQL = String.Format(SQL, DupeCriteriaID, String.Join(" and ", DupCriteria, 0, Total))
 
         Conn = ConnectObj()

@@ -68,8 +68,12 @@ Namespace Global.Outlook
                 f.Controls.AddRange(New Control() {tree, ok, cancel})
                 f.AcceptButton = ok
                 f.CancelButton = cancel
-                If f.ShowDialog() <> DialogResult.OK OrElse tree.SelectedNode Is Nothing Then Return Nothing
-                Return CType(tree.SelectedNode.Tag, MAPIFolder)
+                ' The choice is kept as it is made: Mono's tree forgets its selection once the
+                ' dialog has closed.
+                Dim chosen As MAPIFolder = Nothing
+                AddHandler tree.AfterSelect, Sub(s, e) chosen = CType(e.Node.Tag, MAPIFolder)
+                If f.ShowDialog() <> DialogResult.OK Then Return Nothing
+                Return chosen
             End Using
         End Function
 

@@ -3,8 +3,10 @@
 ''' marker and the mail actions, through the program's classes.
 ''' </summary>
 Public Class MailTests
+    Implements IDisposable
 
     Private ReadOnly Store As String = NewFolder()
+    Private ReadOnly SavedStore As String = Environment.GetEnvironmentVariable("NOCLONE_MAIL_STORE")
     Private ReadOnly DB As SearchDB = NewDatabase()
 
     Private Sub WriteMail(ByVal folder As String, ByVal name As String, ByVal from As String, ByVal subject As String, ByVal received As String, ByVal body As String)
@@ -18,10 +20,15 @@ Public Class MailTests
         WriteMail("Archive", "m2", "ann@mail.example", "Meeting", "Tue, 3 Mar 2026 10:00:00 +0000", "See you at ten.")
         WriteMail("Inbox", "m3", "bob@mail.example", "Meeting", "Wed, 4 Mar 2026 10:00:00 +0000", "Another meeting, other text.")
         WriteMail("Inbox", "m4", "bob@mail.example", "Lunch", "Thu, 5 Mar 2026 10:00:00 +0000", "Lunch at one?")
+        WriteMail("Inbox", "m5", "cat@mail.example", "Lunch?", "Thu, 5 Mar 2026 11:00:00 +0000", "Lunch at one?")
     End Sub
 
-    ''' <summary>Searches the whole store with the e-mail criteria given, as the e-mail preset does.</summary>
-    Private Sub ScanMail(ByVal sameBody As Boolean)
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("NOCLONE_MAIL_STORE", SavedStore)
+    End Sub
+
+    ''' <summary>Searches the whole store for mails with the same subject (and body).</summary>
+    Private Sub ScanMail()
         Dim ol As New OLHelper
         Dim args As New SearchEngine.SearchArgs
         Dim p As New SearchEngine.SearchPath
@@ -34,14 +41,14 @@ Public Class MailTests
         args.ExclFolders = New String() {}
         args.mEmailArg.Valid = True
         args.mEmailArg.SameTitle = True
-        args.mEmailArg.SameMailBody = sameBody
         DB.SrchArg = args
         Scan(args)
     End Sub
 
-    Private Function MailGroups() As List(Of String)
+    ''' <summary>The mail groups of the result as "folder:sender" lists.</summary>
+    Private Function MailGroups(ByVal db As SearchDB) As List(Of String)
         Dim byGroup As New SortedDictionary(Of Integer, List(Of String))
-        For Each row As DataRow In DB.GetUIResult(0, 100).Rows
+        For Each row As DataRow In db.GetUIResult(0, 100).Rows
             Dim g As Integer = CInt(row("DupeMailID"))
             If Not byGroup.ContainsKey(g) Then byGroup(g) = New List(Of String)
             byGroup(g).Add(CStr(row("MailFolder")) & ":" & CStr(row("FromAddr")))
@@ -51,15 +58,26 @@ Public Class MailTests
             l.Sort()
             r.Add(String.Join(",", l))
         Next
+        r.Sort()
         Return r
     End Function
 
     <Fact>
-    Public Sub SameSubjectAndBodyAreDuplicates()
-        Assert.True(OLHelper.IsOLAvailable())
-        ScanMail(True)
-        Assert.Equal(New List(Of String) From {"\\Personal Folders\Archive:ann@mail.example,\\Personal Folders\Inbox:ann@mail.example"}, MailGroups())
+    Public Sub EmailSearchFromTheSearchPanelFindsTheDuplicateMails()
+        Using f As MainForm = StartMainWindow()
+            Dim panel As SearchPanel = FindControl(Of SearchPanel)(f)
+            ' Look for: duplicate e-mails, with no field ticked, so the bodies alone decide; the
+            ' folder typed in the path box.
+            panel.LstPredefined.SelectedIndex = 8
+            panel.txtPath.Text = "\\Personal Folders"
+            CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            PumpWhile(Function() f.MainBgWork.IsBusy)
+            Assert.Equal(New List(Of String) From {
+                             "\\Personal Folders\Archive:ann@mail.example,\\Personal Folders\Inbox:ann@mail.example",
+                             "\\Personal Folders\Inbox:bob@mail.example,\\Personal Folders\Inbox:cat@mail.example"}, MailGroups(MainLib.gSearchDB))
+        End Using
     End Sub
+
     Private Function MarkedMails() As List(Of String)
         Dim r As New List(Of String)
         For Each row As DataRow In DB.GetAllMarkedMails().Rows
@@ -70,24 +88,23 @@ Public Class MailTests
     End Function
 
     <Fact>
-    Public Sub MailMarkerMarksOlderInAFolderAndBySender()
-        ScanMail(False)
-        ' Bodies are always compared, so the other "Meeting" mail is in no group.
-        Assert.Equal(1, MailGroups().Count)
+    Public Sub MailMarkerMarksOnlyMailsOfDuplicateGroups()
+        ScanMail()
         DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
         Assert.Equal(New List(Of String) From {"ann@mail.example 2"}, MarkedMails())
         DB.ClearMarks()
+        ' The Inbox also holds bob's mails, which are in no group.
         Dim ol As New OLHelper
-        DB.MarkMail(New MarkMailArg With {.FolderID = ol.GetFoldersEntryID("\\Personal Folders\Archive", ol.OLNS.Folders), .Sender = ""})
-        Assert.Equal(New List(Of String) From {"ann@mail.example 3"}, MarkedMails())
+        DB.MarkMail(New MarkMailArg With {.FolderID = ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders), .Sender = ""})
+        Assert.Equal(New List(Of String) From {"ann@mail.example 2"}, MarkedMails())
         DB.ClearMarks()
         DB.MarkMail(New MarkMailArg With {.FolderID = "", .Sender = "bob*"})
-        Assert.Equal(New List(Of String) From {"bob@mail.example 4", "bob@mail.example 5"}, MarkedMails())
+        Assert.Empty(MarkedMails())
     End Sub
 
     <Fact>
     Public Sub DeleteMoveAndPermanentDeleteChangeTheStore()
-        ScanMail(True)
+        ScanMail()
         Dim ol As New OLHelper
         Dim ids As New List(Of String)
         For Each row As DataRow In DB.GetUIResult(0, 100).Rows
@@ -96,14 +113,48 @@ Public Class MailTests
         ol.DeleteMail(ids(0))
         Assert.Equal(1, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Deleted Items")).Length)
         ol.MoveMail(ids(1), ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders))
-        Assert.Equal(3, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Inbox")).Length)
+        Assert.Equal(4, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Inbox")).Length)
         Dim moved As String = ol.GetFoldersEntryID("\\Personal Folders\Deleted Items", ol.OLNS.Folders)
         For Each mail As Outlook.MailItem In ol.EntryID2MAPIFolder(moved).Items
             ol.PermDeleteMail(mail.EntryID)
         Next
         Assert.Empty(Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Deleted Items")))
-        ' The rows of deleted mails leave the result, as MailActionForm has it.
-        DB.RemoveNonExistMail(New String() {"'" & ids(0) & "'"})
-        Assert.Empty(MailGroups())
+    End Sub
+
+    <Fact>
+    Public Sub MovedMailsLeaveTheResultAsDeletedOnesDo()
+        ScanMail()
+        DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
+        ' Action > Move marked e-mails, to a folder typed in the box.
+        Using f As New MailActionForm(True)
+            f.Show()
+            f.TxtPath.Text = "\\Personal Folders\Archive"
+            CallPrivate(f, "BtnOK_Click", Nothing, EventArgs.Empty)
+            PumpWhile(Function() f.BGWMailAction.IsBusy)
+        End Using
+        Assert.Equal(2, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Archive")).Length)
+        Assert.Empty(MailGroups(DB))
+    End Sub
+
+    <Fact>
+    Public Sub SavedMailSessionLoadsAfterAFileResult()
+        Dim session As String = Path.Combine(NewFolder(), "mail.mdb")
+        Using f As MainForm = StartMainWindow()
+            ' A mail search and Search session > Save as, then a file search, each result shown.
+            Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
+            ScanMail()
+            grid.ShowResult(MainLib.gSearchDB, True)
+            SetPrivate(f, "SavePath", session)
+            CallPrivate(f, "SaveSearchSessionToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Dim folder As String = NewFolder()
+            WriteFile(folder, "a.txt", "same")
+            WriteFile(folder, "b.txt", "same")
+            Scan(ArgsFor(folder))
+            grid.ShowResult(MainLib.gSearchDB, True)
+            ' Search session > Load search session: the mail result, with no error shown.
+            Assert.Empty(AnswerDialogs({}, Nothing, Sub() CallPrivate(f, "LoadSession", session, False)))
+            Assert.Equal(2, grid.dgvResult.RowCount)
+            Assert.Equal("ann@mail.example", grid.dgvResult.Rows(0).Cells("FromAddr").Value)
+        End Using
     End Sub
 End Class
