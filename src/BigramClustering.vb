@@ -1,48 +1,59 @@
 ''' <summary>
-''' Similar-content search: each file becomes a profile of its byte bigrams (pairs of adjacent
-''' bytes), two files are as similar as the cosine of their profiles, and DBSCAN groups the files
-''' whose similarity reaches the criteria (DuplicateComparer.CompareSimilarFiles).
+''' Similar-content search: each file becomes a profile of its bytes, two files are as similar as
+''' the share of content their profiles have in common, and DBSCAN groups the files whose
+''' similarity reaches the criteria (DuplicateComparer.CompareSimilarFiles).
 ''' </summary>
 Namespace Global.BigramClustering
 
+''' <summary>
+''' A file's profile. Pairs of single bytes tell only how alike two files' byte statistics are
+''' (any two files of random bytes would be alike), so the profile is built from runs of 8 bytes
+''' (a pair of 4-byte words): the Size smallest of their mixed values, a sample that estimates
+''' the resemblance of two files, the share of runs they have in common.
+''' </summary>
 Public Class ByteBigram
-    Private ReadOnly mCounts As New Dictionary(Of Integer, Integer)
-    Private ReadOnly mNorm As Double
+    Private Const Size As Integer = 256
+    Private ReadOnly mSketch As New SortedSet(Of ULong)
 
     Public Sub New(ByVal Path As String)
         Using fs As New IO.FileStream(Path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
             Dim Buffer(65535) As Byte
-            Dim Prev As Integer = -1
+            Dim Run As ULong = 0
             Dim n As Integer = fs.Read(Buffer, 0, Buffer.Length)
             Do While n > 0
                 For j As Integer = 0 To n - 1
-                    If Prev >= 0 Then
-                        Dim Key As Integer = (Prev << 8) Or Buffer(j)
-                        Dim c As Integer
-                        mCounts.TryGetValue(Key, c)
-                        mCounts(Key) = c + 1
+                    Run = (Run << 8) Or Buffer(j)
+                    ' An xorshift step spreads the runs evenly; being one-to-one, it keeps
+                    ' different runs apart.
+                    Dim h As ULong = Run Xor (Run << 13)
+                    h = h Xor (h >> 7)
+                    h = h Xor (h << 17)
+                    If mSketch.Count < Size Then
+                        mSketch.Add(h)
+                    ElseIf h < mSketch.Max AndAlso mSketch.Add(h) Then
+                        mSketch.Remove(mSketch.Max)
                     End If
-                    Prev = Buffer(j)
                 Next
                 n = fs.Read(Buffer, 0, Buffer.Length)
             Loop
         End Using
-        Dim Sum As Double
-        For Each c As Integer In mCounts.Values
-            Sum += CDbl(c) * c
-        Next
-        mNorm = Math.Sqrt(Sum)
     End Sub
 
-    ''' <summary>Cosine similarity of the two profiles, from 0 (nothing shared) to 1.</summary>
+    ''' <summary>
+    ''' The estimated resemblance, from 0 (nothing shared) to 1: of the Size smallest values of
+    ''' both profiles together, the share that both files hold.
+    ''' </summary>
     Public Function Similarity(ByVal Other As ByteBigram) As Double
-        If mNorm = 0 OrElse Other.mNorm = 0 Then Return If(mNorm = Other.mNorm, 1.0, 0.0)
-        Dim Dot As Double
-        For Each kv As KeyValuePair(Of Integer, Integer) In mCounts
-            Dim c As Integer
-            If Other.mCounts.TryGetValue(kv.Key, c) Then Dot += CDbl(kv.Value) * c
+        If mSketch.Count = 0 OrElse Other.mSketch.Count = 0 Then Return If(mSketch.Count = Other.mSketch.Count, 1.0, 0.0)
+        Dim Union As New SortedSet(Of ULong)(mSketch)
+        Union.UnionWith(Other.mSketch)
+        Dim Taken, Both As Integer
+        For Each h As ULong In Union
+            If Taken = Size Then Exit For
+            Taken += 1
+            If mSketch.Contains(h) AndAlso Other.mSketch.Contains(h) Then Both += 1
         Next
-        Return Dot / (mNorm * Other.mNorm)
+        Return Both / Taken
     End Function
 End Class
 

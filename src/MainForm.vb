@@ -640,9 +640,10 @@ Public Class MainForm
 
         If pnlResult.dgvResult.SelectedRows.Count > 0 Then
             If pnlResult.dgvResult.Columns.Contains("FolderPath") Then
-                ' Whole-group preview relies on duplicate groups, so it is skipped when the search
-                ' looked for unique files. Only SelectedRows(0) is used.
-                If My.Settings.PreviewWholeGroup And Not MainLib.gSearchDB.SrchArg.UniqueFiles Then
+                ' Whole-group preview relies on duplicate groups, so it is skipped when the result
+                ' has none: then the grid has no group column (ResultPanel.FillDupes). Only
+                ' SelectedRows(0) is used.
+                If My.Settings.PreviewWholeGroup And pnlResult.dgvResult.Columns.Contains("DupeGroupID") Then
                     Dim row As DataGridViewRow = pnlResult.dgvResult.SelectedRows(0)
                     Dim idx As Integer = row.Index
                     Dim i As Integer = idx

@@ -63,6 +63,15 @@ Public Module MainLib
     End Sub
 
     ''' <summary>True when the path lies on a network drive; here, on a network mount.</summary>
+    ''' <summary>
+    ''' Windows' system folder. Mono gives none, so the windir folder stands for it, as it does for
+    ''' notepad.exe (run.sh points windir at the Notepad stand-in's folder).
+    ''' </summary>
+    Public Function SystemDirectory() As String
+        If Environment.SystemDirectory <> "" Then Return Environment.SystemDirectory
+        Return Environment.GetEnvironmentVariable("windir") & ""
+    End Function
+
     Public Function IsNetworkDrive(ByVal Path As String) As Boolean
         Try
             Dim Full As String = IO.Path.GetFullPath(Path)

@@ -3,7 +3,8 @@ Imports Mono.Unix.Native
 ''' <summary>
 ''' File identity and hard links. On Windows these came from NTFS's file index; here the file
 ''' system's stat gives the same facts: the inode number (split into high and low halves) and the
-''' device identify the physical file, and st_nlink is its number of links.
+''' device identify the physical file, and st_nlink is its number of links. Like NTFS's, both
+''' halves are above zero, as the program takes only such an index for a file's identity.
 ''' </summary>
 Public Class NTFSFileHelper
 
@@ -20,9 +21,8 @@ Public Class NTFSFileHelper
     Public Shared Sub GetFileUniqueIndex(ByVal Path As String, ByRef IndexHigh As Integer, ByRef IndexLow As Integer, ByRef NumberOfLinks As Integer, ByRef DriveSN As Integer)
         Dim st As Mono.Unix.Native.Stat
         If Syscall.stat(UnixPath(Path), st) <> 0 Then Throw New IO.IOException(Stdlib.strerror(Stdlib.GetLastError()) & ": " & Path)
-        Dim Inode() As Byte = BitConverter.GetBytes(st.st_ino)
-        IndexLow = BitConverter.ToInt32(Inode, 0)
-        IndexHigh = BitConverter.ToInt32(Inode, 4)
+        IndexLow = CInt(st.st_ino Mod 1073741824UL) + 1
+        IndexHigh = CInt(st.st_ino \ 1073741824UL) + 1
         NumberOfLinks = CInt(st.st_nlink)
         DriveSN = CInt(st.st_dev And &H7FFFFFFFUL)
     End Sub

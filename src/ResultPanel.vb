@@ -303,6 +303,9 @@ Public Class ResultPanel
         ' Clearing dlgreport lets the report dialog and OnStatCounted fire again for the next
         ' result.
         dlgreport = Nothing
+        ' The rows go first: Mono removes the columns one by one, and a selected row would
+        ' raise SelectionChanged (and so the preview) with half the columns gone.
+        dgvResult.RowCount = 0
         dgvResult.ColumnCount = 0
         lblDupeCount.Text = ""
     End Sub

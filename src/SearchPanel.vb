@@ -452,23 +452,22 @@ Public Class SearchPanel
     Private Sub CheckSystemDrive(ByVal FolderStr As String)
 
         'check system drive.
-        If Len(FolderStr) = 3 Then
-            ' A length of 3 means a drive root such as "C:\", compared with the root of the system
-            ' directory: "C:\Windows\system32" gives "C:\". The string comparison is
-            ' case-sensitive.
-            If System.Environment.SystemDirectory.Substring(0, 3) = FolderStr Then
-                MyMsgBoxNSettings(gUserSettings.DontShowSrchPersonal, My.Resources.DialogMessage.SP_RecommendSearch, My.Resources.DialogMessage.SP_PersonalData, frmMyMsgBox.enumIconType.icoTips)
-            End If
+        ' A drive root such as "C:\" (here "/", given as "/\") is compared with the root of the
+        ' system folder's drive: "C:\Windows\system32" gives "C:\". The string comparison is
+        ' case-sensitive.
+        If SystemDirectory() <> "" AndAlso FolderStr.TrimEnd("\"c) = IO.Path.GetPathRoot(SystemDirectory()).TrimEnd("\"c) Then
+            MyMsgBoxNSettings(gUserSettings.DontShowSrchPersonal, My.Resources.DialogMessage.SP_RecommendSearch, My.Resources.DialogMessage.SP_PersonalData, frmMyMsgBox.enumIconType.icoTips)
         End If
 
     End Sub
 
     Private Sub InitProtectFolders()
-        ' Created only once. Calling again does not refill or reset the list.
+        ' Created only once. Calling again does not refill or reset the list. AddPath looks the
+        ' folders up by key, in its own form with a trailing "\".
         If gProtectDir Is Nothing Then
             gProtectDir = New Collection()
-            gProtectDir.Add(System.Environment.SystemDirectory)
-            gProtectDir.Add(My.Computer.FileSystem.SpecialDirectories.ProgramFiles)
+            gProtectDir.Add(SystemDirectory(), SystemDirectory() & "\")
+            gProtectDir.Add(My.Computer.FileSystem.SpecialDirectories.ProgramFiles, My.Computer.FileSystem.SpecialDirectories.ProgramFiles & "\")
         End If
     End Sub
 

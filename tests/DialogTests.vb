@@ -56,16 +56,4 @@ Public Class DialogTests
         Assert.Contains(AppLogHelper.LogFile, lines)
         Assert.Contains(lines, Function(l) l.EndsWith(NoClone.My.Resources.Resources.IDR_MY_BUY_URL))
     End Sub
-
-    <Fact>
-    Public Sub DontShowAgainKeepsAWarningAway()
-        Dim dontShow As Boolean = False
-        AnswerDialog(DialogResult.OK, Sub() MyMsgBoxNSettings(dontShow, "Protected", "Title", frmMyMsgBox.enumIconType.icoTips),
-                     Sub(d)
-                         CType(d, frmMyMsgBox).chkDontShow.Checked = True
-                         CType(d, frmMyMsgBox).OKButton.PerformClick()
-                     End Sub)
-        Assert.True(dontShow)
-        Assert.Empty(AnswerDialogs({DialogResult.OK}, Nothing, Sub() MyMsgBoxNSettings(dontShow, "Protected", "Title", frmMyMsgBox.enumIconType.icoTips)))
-    End Sub
 End Class

@@ -48,4 +48,25 @@ Public Class ResultTests
             Assert.Equal(New Drawing.Size(120, 60), pm.PicPreview.Image.Size)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub WholeGroupPreviewFollowsTheSelectionWithoutGroupsAndAcrossANewSearch()
+        Using f As MainForm = StartMainWindow()
+            NoClone.My.MySettings.Default.PreviewWholeGroup = True
+            Try
+                ' Empty files: a result with no groups, so the grid has no group column.
+                WriteFile(Folder, "z1.png", "")
+                WriteFile(Folder, "a/z2.png", "")
+                Scan(PresetArgs(Folder, DlgDefine.DefineType.ZeroSizeFile))
+                Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
+                grid.ShowResult(MainLib.gSearchDB, True)
+                grid.dgvResult.Rows(1).Selected = True
+                ' Search session > New search clears the grid under the selected row.
+                CallPrivate(f, "NewSearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(0, grid.dgvResult.RowCount)
+            Finally
+                NoClone.My.MySettings.Default.PreviewWholeGroup = False
+            End Try
+        End Using
+    End Sub
 End Class

@@ -41,6 +41,17 @@ Public Class ScanTests
         WriteMp3("music/song.mp3", 3000, "Song", 3)
         WriteMp3("music/song (2).mp3", 3100, "Song", 3)
         WriteMp3("music/other.mp3", 2900, "Other", 4)
+        ' Large files (the presets' 1024 KB and more): a copied one and an unrelated one of
+        ' random bytes, and two empty files.
+        Dim big(1100000) As Byte
+        r.NextBytes(big)
+        File.WriteAllBytes(Path.Combine(Folder, "docs/big.bin"), big)
+        File.WriteAllBytes(Path.Combine(Folder, "other/big.bin"), big)
+        Dim noise(1200000) As Byte
+        r.NextBytes(noise)
+        File.WriteAllBytes(Path.Combine(Folder, "docs/noise.bin"), noise)
+        WriteFile(Folder, "docs/empty1.txt", "")
+        WriteFile(Folder, "other/empty2.txt", "")
     End Sub
 
     Private Function ScanWith(ByVal preset As DlgDefine.DefineType) As List(Of String)
@@ -52,13 +63,13 @@ Public Class ScanTests
 
     <Fact>
     Public Sub ExactDuplicatesHaveTheSameContentAndExtension()
-        ' Not the .doc copy (other extension), the hidden file or the excluded folder.
-        Assert.Equal(New List(Of String) From {"report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.ExactDupesFiles))
+        ' Not the .doc copy (other extension), the hidden file, the excluded folder or empty files.
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.ExactDupesFiles))
     End Sub
 
     <Fact>
     Public Sub SameNameFindsNamesWhateverTheContent()
-        Assert.Equal(New List(Of String) From {"notes.txt,notes.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SameNameExactDupeFiles))
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin", "notes.txt,notes.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SameNameExactDupeFiles))
     End Sub
 
     <Fact>
@@ -68,19 +79,23 @@ Public Class ScanTests
 
     <Fact>
     Public Sub SimilarContentGroupsNearlyEqualFiles()
-        Assert.Equal(New List(Of String) From {"draft1.txt,draft2.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
+        ' Not the unrelated random file, near the copied one in size.
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin", "draft1.txt,draft2.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
     End Sub
 
     <Fact>
-    Public Sub SizePresetsLeaveOutSmallAndNonEmptyFiles()
-        Assert.Empty(ScanWith(DlgDefine.DefineType.LargeDupeFiles))
-        Assert.Empty(ScanWith(DlgDefine.DefineType.ZeroSizeFile))
+    Public Sub SizePresetsTakeLargeOrEmptyFilesOnly()
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin"}, ScanWith(DlgDefine.DefineType.LargeDupeFiles))
+        ' Without a criterion nothing is grouped: the result is one list of the files found.
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin,noise.bin"}, ScanWith(DlgDefine.DefineType.LargeFiles))
+        Assert.Equal(New List(Of String) From {"empty1.txt,empty2.txt"}, ScanWith(DlgDefine.DefineType.ZeroSizeFile))
     End Sub
 
     <Fact>
-    Public Sub HardLinksAreOneFileNotDuplicates()
-        File.WriteAllText(Path.Combine(Folder, "docs/linked.bin"), "linked data")
+    Public Sub HardLinksOfADuplicateJoinItsGroup()
+        WriteFile(Folder, "docs/linked.bin", "linked data")
+        WriteFile(Folder, "other/linked.bin", "linked data")
         Assert.Equal(0, Mono.Unix.Native.Syscall.link(Path.Combine(Folder, "docs/linked.bin"), Path.Combine(Folder, "docs/linked-hard.bin")))
-        Assert.DoesNotContain("linked-hard.bin,linked.bin", ScanWith(DlgDefine.DefineType.ExactDupesFiles))
+        Assert.Contains("linked.bin,linked.bin,linked-hard.bin", ScanWith(DlgDefine.DefineType.ExactDupesFiles))
     End Sub
 End Class

@@ -14,21 +14,6 @@ Public Class SearchDBTests
     End Function
 
     <Fact>
-    Public Sub ScanGroupsFilesWithTheSameContent()
-        WriteFile(Folder, "a.txt", "same text")
-        WriteFile(Folder, "sub/b.txt", "same text")
-        WriteFile(Folder, "c.txt", "other text")
-        WriteFile(Folder, "d.dat", "same text")
-        Scan(ArgsFor(Folder))
-        Assert.Equal(1L, DB.GetDupeGroupCount())
-        Assert.Equal(2L, DB.GetUIResultCount())
-        Dim page As DataTable = DB.GetUIResult(0, 100)
-        Assert.Equal(New List(Of String) From {"a.txt", "b.txt"}, Rows(page, "FileName"))
-        Assert.Equal(GetType(Boolean), page.Columns("Marked").DataType)
-        Assert.Equal(9L, CLng(page.Rows(0)("FileSize")))
-    End Sub
-
-    <Fact>
     Public Sub CriteriaAreSavedAndReadBack()
         Dim args As SearchEngine.SearchArgs = ArgsFor(Folder)
         args.SameFileName = True

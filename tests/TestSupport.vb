@@ -111,8 +111,8 @@ End Module
 Public Module DialogSupport
     ''' <summary>
     ''' Runs an action of the program and answers the modal dialogs that it shows on this thread,
-    ''' in turn: act (when given) on the first, then each its answer; any dialog past the answers
-    ''' gets Cancel, so a test ends rather than hangs on a dialog it did not expect. Returns the
+    ''' in turn: act (when given) on each, then each its answer; any dialog past the answers gets
+    ''' Cancel, so a test ends rather than hangs on a dialog it did not expect. Returns the
     ''' dialogs that came.
     ''' </summary>
     Public Function AnswerDialogs(ByVal answers() As DialogResult, ByVal act As Action(Of Form), ByVal run As Action) As List(Of Form)
@@ -122,7 +122,7 @@ Public Module DialogSupport
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso f.Visible AndAlso Not f.InvokeRequired AndAlso Not seen.Contains(f) Then
                                        seen.Add(f)
-                                       If seen.Count = 1 AndAlso act IsNot Nothing Then act(f)
+                                       If act IsNot Nothing Then act(f)
                                        If f.Visible Then f.DialogResult = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
                                        Exit For
                                    End If
