@@ -36,11 +36,9 @@ Public Class DlgDupeReport
 		End If
         ' adjust accumulative savings
         If action.IndexOf(My.Resources.DialogMessage.RD_SaveSpaceAction) = 0 Then
-            ' An action text starting with RD_SaveSpaceAction counts as a removal; any other
-            ' action adds to the found-duplicates totals.
+            ' An action text starting with RD_SaveSpaceAction counts as a removal. A scan's
+            ' totals are counted once, by MainForm.OnStatCounted, before its report is made.
             StoreRemoveStat(CInt(NumOfFile), mtotalsize)
-        Else
-            StoreDupeStat(CInt(NumOfFile), mtotalsize)
         End If
         Dim accumnum As Integer
         Dim accumsize As Long

@@ -130,7 +130,6 @@
         resources.ApplyResources(Me.OKButton, "OKButton")
         Me.OKButton.BackColor = System.Drawing.SystemColors.Control
         Me.OKButton.Cursor = System.Windows.Forms.Cursors.Default
-        Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.OKButton.ForeColor = System.Drawing.SystemColors.ControlText
         Me.OKButton.Name = "OKButton"
         Me.OKButton.UseVisualStyleBackColor = False

@@ -296,8 +296,10 @@ ErrorHandler:
                     mdlgActionProgress.ShowDialog()
             End Select
 
-            ' This is reached only after the progress dialog has closed.
-            Me.Hide()
+            ' This is reached only after the progress dialog has closed. Yes tells the caller that
+            ' the action ran; OK sets it here rather than as the button's DialogResult, which
+            ' Mono applies at the click, closing the dialog even when a check above failed.
+            Me.DialogResult = DialogResult.Yes
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)

@@ -341,11 +341,13 @@ Public Class ResultPanel
         End With
 
         ' The report dialog and OnStatCounted happen only once per result. NewResult sets
-        ' dlgreport back to Nothing, which allows them again.
+        ' dlgreport back to Nothing, which allows them again. OnStatCounted counts the scan, so
+        ' the report shows totals that include it.
         If (dlgreport Is Nothing) And (My.Settings.ShowReports) Then
+            RaiseEvent OnStatCounted(FileCount, MaxRecoverable)
             dlgreport = New DlgDupeReport(IIf(mSrchDB.SrchArg.mEmailArg.Valid, "Scan for duplicate email", "Scan for duplicate files"),
                                           FileCount, MaxRecoverable)
-            RaiseEvent OnStatCounted(FileCount, MaxRecoverable)
+            dlgreport.ShowDialog()
         End If
     End Sub
 

@@ -126,11 +126,11 @@ ErrHandler:
                 p = row.Item("FolderPath")
                 ' A UNC path loses its leading "\\" so the server becomes the root node. For
                 ' example, "\\srv\share\a" splits into {"srv","share","a"}, and "C:\a\b" splits
-                ' into {"C:","a","b"}.
+                ' into {"C:","a","b"}; here "/a/b" splits into {"","a","b"}.
                 If p.IndexOf("\\") = 0 Then
                     p = p.Substring(2)
                 End If
-                Ds = p.Split(New Char() {"\"})
+                Ds = p.Split(New Char() {IO.Path.DirectorySeparatorChar})
                 n = TvwFolders.Nodes.Item(Ds(0))
                 If n Is Nothing Then
                     n = TvwFolders.Nodes.Add(Ds(0), Ds(0))
@@ -150,7 +150,7 @@ ErrHandler:
                 If p.IndexOf("\\") = 0 Then
                     p = p.Substring(2)
                 End If
-                Ds = p.Split(New Char() {"\"})
+                Ds = p.Split(New Char() {IO.Path.DirectorySeparatorChar})
                 FileInfo.ds = Ds
                 FileInfo.FolderID = dr.Item("FolderID")
                 Worker.ReportProgress(50, FileInfo)

@@ -124,4 +124,15 @@ Public Class FileActionTests
         Assert.Contains(copies, Function(c) c.EndsWith(Path.Combine("dupes2", "b" & Tag & ".txt")))
         Assert.True(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
     End Sub
+
+    <Fact>
+    Public Sub MoveWithNoDestinationAsksForOneAndStaysOpen()
+        Using f As New FileActionForm(FileActionForm.enumOpType.OpTypeMove, DB)
+            f.Show()
+            ' OK with the destination box empty: "Please choose a destination folder", and the
+            ' dialog keeps no result that would close it.
+            AnswerDialog(DialogResult.OK, Sub() f.OKButton.PerformClick())
+            Assert.Equal(DialogResult.None, f.DialogResult)
+        End Using
+    End Sub
 End Class

@@ -72,4 +72,17 @@ Public Class MarkTests
         Assert.Equal(1L, DB.GetNumberOfMarkedFile())
         Assert.False(DB.ExistAllMarkedGroup())
     End Sub
+
+    <Fact>
+    Public Sub SmartMarkerMarksTheFilesOfTheTickedFolder()
+        Using f As New SmartMarkerForm(DB)
+            f.Show()
+            PumpWhile(Function() f.BGWorkFillFolders.IsBusy)
+            ' Advanced > Choose folders: tick "a", then Mark.
+            f.TvwFolders.Nodes.Find("a", True).Single().Checked = True
+            CallPrivate(f, "cmdMark_Click", Nothing, EventArgs.Empty)
+            PumpWhile(Function() f.BGWorkMark.IsBusy)
+        End Using
+        Assert.Equal(New List(Of String) From {"a/x.txt"}, Marked())
+    End Sub
 End Class

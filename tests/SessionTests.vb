@@ -64,4 +64,32 @@ Public Class SessionTests
         Assert.Equal(1, AppLogHelper.GetNumOfError())
         Assert.Contains(notAFolder, File.ReadAllText(AppLogHelper.LogFile))
     End Sub
+
+    <Fact>
+    Public Sub AScanIsReportedAndCountedOnce()
+        Dim folder As String = NewFolder()
+        WriteFile(folder, "a.txt", "same")
+        WriteFile(folder, "b.txt", "same")
+        Dim before, after, removed, quota As Integer
+        Dim size, removedSize As Long
+        StatHelper.GetAccumStat(before, size, removed, removedSize, quota)
+        Using f As MainForm = StartMainWindow()
+            NoClone.My.MySettings.Default.ShowReports = True
+            Try
+                ' Search session > Search on the folder in the path box; the report follows the
+                ' counts line of the result.
+                FindControl(Of SearchPanel)(f).txtPath.Text = folder
+                Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
+                Dim report As Form = AnswerDialog(DialogResult.OK, Sub()
+                                                                       CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+                                                                       PumpWhile(Function() f.MainBgWork.IsBusy OrElse grid.lblDupeCount.Text = "")
+                                                                   End Sub)
+                Assert.IsType(Of DlgDupeReport)(report)
+            Finally
+                NoClone.My.MySettings.Default.ShowReports = False
+            End Try
+        End Using
+        StatHelper.GetAccumStat(after, size, removed, removedSize, quota)
+        Assert.Equal(before + 2, after)
+    End Sub
 End Class

@@ -25,6 +25,8 @@ Public Module TestRunner
                                     current = info.TestDisplayName
                                     lastProgress = Now
                                 End Sub
+        ' The scan report, a dialog after each result, is off but in the test that answers it.
+        NoClone.My.MySettings.Default.ShowReports = False
         runner.Start()
         ' A test left waiting, on a dialog that nothing answers say, must not hold the run: after
         ' two minutes with no test started the run ends as failed.

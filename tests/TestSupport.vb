@@ -167,6 +167,8 @@ Public Module DialogSupport
     Public Function StartMainWindow() As MainForm
         ' The update check has its own test; here it would depend on this machine's network.
         NoClone.My.MySettings.Default.LastCheckUpdate = Now
+        ' As in a new process, the search panel opens the working database itself.
+        MainLib.gSearchDB = Nothing
         Dim f As New MainForm
         Dim reg As Form = AnswerDialog(DialogResult.Cancel,
                                        Sub()
