@@ -567,6 +567,9 @@ Public Class MainForm
     ''' Runs on the UI thread once DoWork ends. The st value set in OnSearch gives the elapsed time.
     ''' </summary>
     Private Sub MainBgWork_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles MainBgWork.RunWorkerCompleted
+        ' An exception that ended the scan reaches only this handler; logged, it is counted in
+        ' the report's errors.
+        If e.Error IsNot Nothing Then AppLogHelper.LogException(e.Error, "")
         pnlResult.ShowResult(MainLib.gSearchDB, True)
 
         'Trim down memory

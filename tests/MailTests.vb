@@ -157,4 +157,19 @@ Public Class MailTests
             Assert.Equal("ann@mail.example", grid.dgvResult.Rows(0).Cells("FromAddr").Value)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AMailScanThatFailsCountsAnError()
+        Using f As MainForm = StartMainWindow()
+            Dim panel As SearchPanel = FindControl(Of SearchPanel)(f)
+            panel.LstPredefined.SelectedIndex = 8
+            ' "Search targets" > Add a folder, which is then removed from the store, and Search.
+            panel.txtPath.Text = "\\Personal Folders\Archive"
+            CallPrivate(panel, "Button2_Click_1", Nothing, EventArgs.Empty)
+            Directory.Delete(Path.Combine(Store, "Personal Folders", "Archive"), True)
+            CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            PumpWhile(Function() f.MainBgWork.IsBusy)
+            Assert.Equal(1, AppLogHelper.GetNumOfError())
+        End Using
+    End Sub
 End Class

@@ -77,12 +77,12 @@ Public Class SessionTests
             NoClone.My.MySettings.Default.ShowReports = True
             Try
                 ' Search session > Search on the folder in the path box; the report follows the
-                ' counts line of the result.
+                ' result's counts line (after "Getting statistics").
                 FindControl(Of SearchPanel)(f).txtPath.Text = folder
                 Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
                 Dim report As Form = AnswerDialog(DialogResult.OK, Sub()
                                                                        CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-                                                                       PumpWhile(Function() f.MainBgWork.IsBusy OrElse grid.lblDupeCount.Text = "")
+                                                                       PumpWhile(Function() f.MainBgWork.IsBusy OrElse grid.lblDupeCount.Text = "" OrElse grid.lblDupeCount.Text = NoClone.My.Resources.DialogMessage.DB_GetStat)
                                                                    End Sub)
                 Assert.IsType(Of DlgDupeReport)(report)
             Finally
