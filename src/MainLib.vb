@@ -77,7 +77,7 @@ Public Module MainLib
             Dim Full As String = IO.Path.GetFullPath(Path)
             Dim Drive As IO.DriveInfo = Nothing
             For Each d As IO.DriveInfo In IO.DriveInfo.GetDrives()
-                If Full.StartsWith(d.Name) AndAlso (Drive Is Nothing OrElse d.Name.Length > Drive.Name.Length) Then Drive = d
+                If (Full & "/").StartsWith(d.Name.TrimEnd("/"c) & "/") AndAlso (Drive Is Nothing OrElse d.Name.Length > Drive.Name.Length) Then Drive = d
             Next
             Return Drive.DriveType = IO.DriveType.Network
         Catch
