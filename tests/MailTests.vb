@@ -70,8 +70,7 @@ Public Class MailTests
             ' folder typed in the path box.
             panel.LstPredefined.SelectedIndex = 8
             panel.txtPath.Text = "\\Personal Folders"
-            CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-            PumpWhile(Function() f.MainBgWork.IsBusy)
+            SearchFromTheMenu(f)
             Assert.Equal(New List(Of String) From {
                              "\\Personal Folders\Archive:ann@mail.example,\\Personal Folders\Inbox:ann@mail.example",
                              "\\Personal Folders\Inbox:bob@mail.example,\\Personal Folders\Inbox:cat@mail.example"}, MailGroups(MainLib.gSearchDB))
@@ -165,10 +164,9 @@ Public Class MailTests
             panel.LstPredefined.SelectedIndex = 8
             ' "Search targets" > Add a folder, which is then removed from the store, and Search.
             panel.txtPath.Text = "\\Personal Folders\Archive"
-            CallPrivate(panel, "Button2_Click_1", Nothing, EventArgs.Empty)
+            TargetButton(panel, "Add").PerformClick()
             Directory.Delete(Path.Combine(Store, "Personal Folders", "Archive"), True)
-            CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-            PumpWhile(Function() f.MainBgWork.IsBusy)
+            SearchFromTheMenu(f)
             Assert.Equal(1, AppLogHelper.GetNumOfError())
         End Using
     End Sub

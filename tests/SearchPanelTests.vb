@@ -1,12 +1,6 @@
 ''' <summary>The search panel's target list and the warnings shown when a folder is added.</summary>
 Public Class SearchPanelTests
 
-    ''' <summary>The button with this caption in the "Search targets" box, opened as a user opens it.</summary>
-    Private Function TargetButton(ByVal panel As SearchPanel, ByVal caption As String) As Button
-        If Not panel.pnlPaths.Visible Then CallPrivate(panel, "LinkLabel1_LinkClicked", Nothing, Nothing)
-        Return panel.pnlPaths.Controls.OfType(Of Button)().Single(Function(b) b.Text = caption)
-    End Function
-
     <Fact>
     Public Sub SearchTargetsAddAndRemoveAsTheirCaptionsSay()
         Using f As MainForm = StartMainWindow()

@@ -77,13 +77,9 @@ Public Class SessionTests
             NoClone.My.MySettings.Default.ShowReports = True
             Try
                 ' Search session > Search on the folder in the path box; the report follows the
-                ' result's counts line (after "Getting statistics").
+                ' result's counts line.
                 FindControl(Of SearchPanel)(f).txtPath.Text = folder
-                Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
-                Dim report As Form = AnswerDialog(DialogResult.OK, Sub()
-                                                                       CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
-                                                                       PumpWhile(Function() f.MainBgWork.IsBusy OrElse grid.lblDupeCount.Text = "" OrElse grid.lblDupeCount.Text = NoClone.My.Resources.DialogMessage.DB_GetStat)
-                                                                   End Sub)
+                Dim report As Form = AnswerDialog(DialogResult.OK, Sub() SearchFromTheMenu(f))
                 Assert.IsType(Of DlgDupeReport)(report)
             Finally
                 NoClone.My.MySettings.Default.ShowReports = False

@@ -22,6 +22,12 @@ Public Module TestSupport
         Return p
     End Function
 
+    ''' <summary>The button with this caption in the "Search targets" box, opened as a user opens it.</summary>
+    Public Function TargetButton(ByVal panel As SearchPanel, ByVal caption As String) As Button
+        If Not panel.pnlPaths.Visible Then CallPrivate(panel, "LinkLabel1_LinkClicked", Nothing, Nothing)
+        Return panel.pnlPaths.Controls.OfType(Of Button)().Single(Function(b) b.Text = caption)
+    End Function
+
     ''' <summary>The first control of type T inside a control, searched depth first.</summary>
     Public Function FindControl(Of T As Control)(ByVal parent As Control) As T
         For Each c As Control In parent.Controls
@@ -158,6 +164,16 @@ Public Module DialogSupport
         AddHandler worker.DoWork, Sub() work(worker)
         worker.RunWorkerAsync()
         PumpWhile(Function() worker.IsBusy)
+    End Sub
+
+    ''' <summary>
+    ''' Search session > Search, then waits until the grid shows the result's counts line (after
+    ''' "Getting statistics"), so nothing of the search is left to arrive in a later test.
+    ''' </summary>
+    Public Sub SearchFromTheMenu(ByVal f As MainForm)
+        CallPrivate(f, "SearchToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
+        PumpWhile(Function() f.MainBgWork.IsBusy OrElse grid.lblDupeCount.Text = "" OrElse grid.lblDupeCount.Text = NoClone.My.Resources.DialogMessage.DB_GetStat)
     End Sub
 
     ''' <summary>
