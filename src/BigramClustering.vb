@@ -23,11 +23,13 @@ Public Class ByteBigram
             Do While n > 0
                 For j As Integer = 0 To n - 1
                     Run = (Run << 8) Or Buffer(j)
-                    ' An xorshift step spreads the runs evenly; being one-to-one, it keeps
+                    ' A mixing step (xor-shifts and multiplications by odd constants) spreads
+                    ' every run over the whole range, so the smallest values are an even sample
+                    ' of all runs, not the runs of zero padding; being one-to-one, it keeps
                     ' different runs apart.
-                    Dim h As ULong = Run Xor (Run << 13)
-                    h = h Xor (h >> 7)
-                    h = h Xor (h << 17)
+                    Dim h As ULong = Multiply(Run Xor (Run >> 33), &HFF51AFD7ED558CCDUL)
+                    h = Multiply(h Xor (h >> 33), &HC4CEB9FE1A85EC53UL)
+                    h = h Xor (h >> 33)
                     If mSketch.Count < Size Then
                         mSketch.Add(h)
                     ElseIf h < mSketch.Max AndAlso mSketch.Add(h) Then
@@ -38,6 +40,14 @@ Public Class ByteBigram
             Loop
         End Using
     End Sub
+
+    ''' <summary>a * b modulo 2^64, from 32-bit halves, as ULong multiplication is checked.</summary>
+    Private Shared Function Multiply(ByVal a As ULong, ByVal b As ULong) As ULong
+        Const Low As ULong = &HFFFFFFFFUL
+        Dim LowProduct As ULong = (a And Low) * (b And Low)
+        Dim Middle As ULong = (LowProduct >> 32) + (((a >> 32) * (b And Low)) And Low) + (((a And Low) * (b >> 32)) And Low)
+        Return (Middle << 32) Or (LowProduct And Low)
+    End Function
 
     ''' <summary>
     ''' The estimated resemblance, from 0 (nothing shared) to 1: of the Size smallest values of

@@ -50,9 +50,26 @@ Public Class ScanTests
         Dim noise(1200000) As Byte
         r.NextBytes(noise)
         File.WriteAllBytes(Path.Combine(Folder, "docs/noise.bin"), noise)
+        ' Two unrelated program-like files, random bytes between zero padding, and a near copy
+        ' of one (a few bytes changed).
+        Dim program1 As Byte() = Padded(r), program2 As Byte() = Padded(r)
+        File.WriteAllBytes(Path.Combine(Folder, "docs/program1.bin"), program1)
+        File.WriteAllBytes(Path.Combine(Folder, "other/program2.bin"), program2)
+        program1(500) = 1 : program1(90000) = 2
+        File.WriteAllBytes(Path.Combine(Folder, "other/program1 copy.bin"), program1)
         WriteFile(Folder, "docs/empty1.txt", "")
         WriteFile(Folder, "other/empty2.txt", "")
     End Sub
+
+    Private Function Padded(ByVal r As Random) As Byte()
+        Dim bytes(1000 * 164 - 1) As Byte
+        For i As Integer = 0 To bytes.Length - 1 Step 164
+            Dim block(99) As Byte
+            r.NextBytes(block)
+            block.CopyTo(bytes, i)
+        Next
+        Return bytes
+    End Function
 
     Private Function ScanWith(ByVal preset As DlgDefine.DefineType) As List(Of String)
         Dim args As SearchEngine.SearchArgs = PresetArgs(Folder, preset)
@@ -79,8 +96,8 @@ Public Class ScanTests
 
     <Fact>
     Public Sub SimilarContentGroupsNearlyEqualFiles()
-        ' Not the unrelated random file, near the copied one in size.
-        Assert.Equal(New List(Of String) From {"big.bin,big.bin", "draft1.txt,draft2.txt", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
+        ' Not the unrelated random file, near the copied one in size, nor the unrelated padded one.
+        Assert.Equal(New List(Of String) From {"big.bin,big.bin", "draft1.txt,draft2.txt", "program1 copy.bin,program1.bin", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
     End Sub
 
     <Fact>
