@@ -37,6 +37,7 @@ Public Class DlgEmailDefine
         db.SrchArg.mEmailArg.SameAttachment = chkAttachment.Checked
         db.SrchArg.mEmailArg.SameFrom = chkFrom.Checked
         db.SrchArg.mEmailArg.SameTo = chkTO.Checked
+        db.SrchArg.mEmailArg.SameBodySize = chkBodySize.Checked
         gSearchDB.SaveCriteria(gSearchDB.SrchArg)
     End Sub
 

@@ -1257,7 +1257,9 @@ Public Class MainForm
 
         If MainLib.gSearchDB.SrchArg.mEmailArg.Valid Then
             Dim ActionForm As New MailActionForm(True)
-            ActionForm.ShowDialog()
+            If ActionForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                pnlResult.RefreshResult(MainLib.gSearchDB, True, Nothing, True)
+            End If
         Else
             Dim ActionForm As New FileActionForm(FileActionForm.enumOpType.OpTypeMove, MainLib.gSearchDB)
             If ActionForm.ShowDialog() = Windows.Forms.DialogResult.Yes Then

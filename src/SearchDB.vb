@@ -3992,6 +3992,7 @@ Public Class SearchDB
                 While ResultReader.Read
                     PathList(Count).Path = ResultReader("MailFolder")
                     PathList(Count).EntryId = ResultReader("EntryId")
+                    PathList(Count).Subfolder = (ResultReader("subFolder") = True)
                     PathList(Count).SearchMaster = ResultReader("IsTarget")
                     PathList(Count).SourceType = SearchEngine.enumSourceType.Emails
                     Count += 1

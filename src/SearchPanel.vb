@@ -619,17 +619,20 @@ Public Class SearchPanel
             If iPath.SearchMaster Then
                 With lstTarget
                     .Items.Add(iPath.Path)
-                    ' Restored entries always get the file icon and no Tag, so they count neither
-                    ' as mail nor as network in AddPath.
+                    ' Restored entries get their source's icon, and mail folders their entry ID
+                    ' as the Tag, as AddPath gives them, so OnSearch scans a mail folder as mail.
+                    ' File entries get no Tag, so they do not count as network in AddPath.
                     .Items(.Items.Count - 1).SubItems.Add(IIf(iPath.Subfolder, My.Resources.DialogMessage.Common_Yes, My.Resources.DialogMessage.Common_No))
-                    .Items(.Items.Count - 1).ImageIndex = 0
+                    .Items(.Items.Count - 1).ImageIndex = iPath.SourceType
+                    .Items(.Items.Count - 1).Tag = iPath.EntryId
                     Me.pnlPaths.Visible = True
                 End With
             Else
                 With lstPath
                     .Items.Add(iPath.Path)
                     .Items(.Items.Count - 1).SubItems.Add(IIf(iPath.Subfolder, My.Resources.DialogMessage.Common_Yes, My.Resources.DialogMessage.Common_No))
-                    .Items(.Items.Count - 1).ImageIndex = 0
+                    .Items(.Items.Count - 1).ImageIndex = iPath.SourceType
+                    .Items(.Items.Count - 1).Tag = iPath.EntryId
                     Me.PnlNonTargetPath.Visible = True
                 End With
 

@@ -77,6 +77,22 @@ Public Class MailTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BodySizeTickedInTheDefinitionIsKept()
+        ' Define what a duplicate is... (e-mail): Body size, OK.
+        Using d As New DlgEmailDefine
+            d.chkBodySize.Checked = True
+            CallPrivate(d, "OK_Button_Click", Nothing, EventArgs.Empty)
+        End Using
+        ' The search and a saved session take it, and the dialog shows it when opened again.
+        Dim stored As New SearchEngine.SearchArgs
+        DB.GetCriteria(stored)
+        Assert.True(stored.mEmailArg.SameBodySize)
+        Using d As New DlgEmailDefine
+            Assert.True(d.chkBodySize.Checked)
+        End Using
+    End Sub
+
     Private Function MarkedMails() As List(Of String)
         Dim r As New List(Of String)
         For Each row As DataRow In DB.GetAllMarkedMails().Rows
@@ -122,21 +138,28 @@ Public Class MailTests
 
     <Fact>
     Public Sub MovedMailsLeaveTheResultAsDeletedOnesDo()
-        ScanMail()
-        DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
-        ' Action > Move marked e-mails, to a folder typed in the box.
-        Using f As New MailActionForm(True)
-            f.Show()
-            f.TxtPath.Text = "\\Personal Folders\Archive"
-            CallPrivate(f, "BtnOK_Click", Nothing, EventArgs.Empty)
-            PumpWhile(Function() f.BGWMailAction.IsBusy)
+        Using f As MainForm = StartMainWindow()
+            Dim grid As ResultPanel = FindControl(Of ResultPanel)(f)
+            ScanMail()
+            grid.ShowResult(MainLib.gSearchDB, True)
+            Assert.Equal(2, grid.dgvResult.RowCount)
+            DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
+            ' Action > Move..., to a folder typed in the box, OK.
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(f, "MoveToolStripMenuItem_Click", Nothing, EventArgs.Empty),
+                         Sub(d)
+                             Dim action As MailActionForm = CType(d, MailActionForm)
+                             action.TxtPath.Text = "\\Personal Folders\Archive"
+                             CallPrivate(action, "BtnOK_Click", Nothing, EventArgs.Empty)
+                             PumpWhile(Function() action.BGWMailAction.IsBusy)
+                         End Sub)
+            Assert.Equal(2, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Archive")).Length)
+            ' The group's other mail is left alone, so the group leaves the grid.
+            Assert.Equal(0, grid.dgvResult.RowCount)
         End Using
-        Assert.Equal(2, Directory.GetFiles(Path.Combine(Store, "Personal Folders", "Archive")).Length)
-        Assert.Empty(MailGroups(DB))
     End Sub
 
     <Fact>
-    Public Sub SavedMailSessionLoadsAfterAFileResult()
+    Public Sub SavedMailSessionLoadsAfterAFileResultAndSearchesAgain()
         Dim session As String = Path.Combine(NewFolder(), "mail.mdb")
         Using f As MainForm = StartMainWindow()
             ' A mail search and Search session > Save as, then a file search, each result shown.
@@ -154,6 +177,11 @@ Public Class MailTests
             Assert.Empty(AnswerDialogs({}, Nothing, Sub() CallPrivate(f, "LoadSession", session, False)))
             Assert.Equal(2, grid.dgvResult.RowCount)
             Assert.Equal("ann@mail.example", grid.dgvResult.Rows(0).Cells("FromAddr").Value)
+            ' Back, and Search again: the loaded target is a mail folder searched with its
+            ' sub-folders.
+            CallPrivate(f, "OnBack", Nothing, EventArgs.Empty)
+            SearchFromTheMenu(f)
+            Assert.Equal(2, grid.dgvResult.RowCount)
         End Using
     End Sub
 
