@@ -298,7 +298,8 @@ ErrorHandler:
 
             ' This is reached only after the progress dialog has closed. Yes tells the caller that
             ' the action ran; OK sets it here rather than as the button's DialogResult, which
-            ' Mono applies at the click, closing the dialog even when a check above failed.
+            ' Windows Forms applies at the click, closing the dialog even when a check above
+            ' failed.
             Me.DialogResult = DialogResult.Yes
 
         Catch ex As Exception

@@ -1495,7 +1495,7 @@ Public Class MainForm
         pnlResult.ShowResult(MainLib.gSearchDB, True)
     End Sub
 
-    Private Sub UpgradeToEnterpriseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeToEnterpriseToolStripMenuItem1.Click
+    Private Sub UpgradeToEnterpriseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpgradeToEnterpriseToolStripMenuItem1.Click, UpgradeToEnterpriseToolStripMenuItem.Click
         Dim dlgUpgrad As New dlgUpgrade
         If dlgUpgrad.ShowDialog = Windows.Forms.DialogResult.OK Then
             UpgradeToolStripMenuItem.Visible = False

@@ -8,9 +8,27 @@ Public Module MainLib
     ''' <summary>True once the current scan's totals have entered the statistics.</summary>
     Public gHaveScanned As Boolean
 
+    ''' <summary>
+    ''' The "don't show again" ticks are kept from one run to the next with SaveSetting, as frmTip
+    ''' keeps its "show tips" box.
+    ''' </summary>
     Friend Structure UserSettings
-        Public DontShowWarnExcludedWin As Boolean
-        Public DontShowSrchPersonal As Boolean
+        Public Property DontShowWarnExcludedWin As Boolean
+            Get
+                Return GetSetting(My.Application.Info.Title, "Options", "DontShowWarnExcludedWin", "False")
+            End Get
+            Set(ByVal value As Boolean)
+                SaveSetting(My.Application.Info.Title, "Options", "DontShowWarnExcludedWin", CStr(value))
+            End Set
+        End Property
+        Public Property DontShowSrchPersonal As Boolean
+            Get
+                Return GetSetting(My.Application.Info.Title, "Options", "DontShowSrchPersonal", "False")
+            End Get
+            Set(ByVal value As Boolean)
+                SaveSetting(My.Application.Info.Title, "Options", "DontShowSrchPersonal", CStr(value))
+            End Set
+        End Property
         Public ShowAtStartup As Boolean
     End Structure
 
@@ -62,7 +80,6 @@ Public Module MainLib
         MsgBox(Message & vbCrLf & "Error " & ErrNumber, MsgBoxStyle.Exclamation)
     End Sub
 
-    ''' <summary>True when the path lies on a network drive; here, on a network mount.</summary>
     ''' <summary>
     ''' Windows' system folder. Mono gives none, so the windir folder stands for it, as it does for
     ''' notepad.exe (run.sh points windir at the Notepad stand-in's folder).
@@ -72,6 +89,7 @@ Public Module MainLib
         Return Environment.GetEnvironmentVariable("windir") & ""
     End Function
 
+    ''' <summary>True when the path lies on a network drive; here, on a network mount.</summary>
     Public Function IsNetworkDrive(ByVal Path As String) As Boolean
         Try
             Dim Full As String = IO.Path.GetFullPath(Path)

@@ -17,6 +17,23 @@ Public Class RegTests
     End Sub
 
     <Fact>
+    Public Sub HelpUpgradeToEnterpriseOpensTheUpgradeDialogWhichRefusesAMadeUpKey()
+        Using f As MainForm = StartMainWindow()
+            ' Help > Upgrade to Enterprise...
+            Assert.IsType(Of dlgUpgrade)(AnswerDialog(DialogResult.Cancel, Sub() f.UpgradeToEnterpriseToolStripMenuItem.PerformClick()))
+        End Using
+        ' A made-up name and key, OK: the refusal, and the dialog stays open.
+        Using d As New dlgUpgrade
+            d.Show()
+            d.txtRegName.Text = "Ann Example"
+            d.TxtRegCode.Text = "ABCDE-12345-FGHIJ"
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(d, "OK_Button_Click", Nothing, EventArgs.Empty))
+            Assert.True(d.Visible)
+        End Using
+        Assert.Equal("", GetSetting(My.Application.Info.Title, "Reg", "RegCode", ""))
+    End Sub
+
+    <Fact>
     Public Sub TrialCapsHardLinksAtFifteenGroupsAfterTheBuyPrompt()
         Assert.Equal(-1, RegHelper.CheckFileActionLimitNTFSLink(15))
         Dim cap As Integer

@@ -31,7 +31,8 @@ Public Class SearchPanelTests
                                                           End Sub,
                                                           Sub() TargetButton(panel, "Add").PerformClick())
                 Assert.IsType(Of frmMyMsgBox)(shown(1))
-                ' Added again: the question only.
+                ' Added again, in the next run too: the question only.
+                MainLib.gUserSettings = New MainLib.UserSettings
                 panel.lstTarget.Items.Clear()
                 panel.txtPath.Text = SystemDirectory()
                 Assert.IsNotType(Of frmMyMsgBox)(AnswerDialog(DialogResult.No, Sub() TargetButton(panel, "Add").PerformClick()))
@@ -41,7 +42,7 @@ Public Class SearchPanelTests
                 Assert.IsType(Of frmMyMsgBox)(AnswerDialog(DialogResult.OK, Sub() TargetButton(panel, "Add").PerformClick()))
                 Assert.Equal(2, panel.lstTarget.Items.Count)
             Finally
-                MainLib.gUserSettings = New MainLib.UserSettings
+                MainLib.gUserSettings.DontShowWarnExcludedWin = False
             End Try
         End Using
     End Sub
