@@ -687,6 +687,10 @@ Public Class SearchPanel
 
         If gSearchDB Is Nothing Then
             gSearchDB = New SearchDB(False)
+            ' The last run's criteria, e-mail ones say, stay stored for Load last session; the
+            ' search takes the file definition shown.
+            gSearchDB.SrchArg.mEmailArg.Valid = False
+            mdlgDefine.ModifySearchArgs(gSearchDB.SrchArg)
         Else
             ' Marks the mail part of the criteria invalid, then applies the new file definition
             ' and saves it.

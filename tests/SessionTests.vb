@@ -66,13 +66,18 @@ Public Class SessionTests
     End Sub
 
     <Fact>
-    Public Sub AScanIsReportedAndCountedOnce()
+    Public Sub AFileScanAfterAnEmailRunIsReportedAndCountedOnce()
         Dim folder As String = NewFolder()
         WriteFile(folder, "a.txt", "same")
         WriteFile(folder, "b.txt", "same")
         Dim before, after, removed, quota As Integer
         Dim size, removedSize As Long
         StatHelper.GetAccumStat(before, size, removed, removedSize, quota)
+        ' The last run searched e-mails: its criteria are left in the working database, while
+        ' the window opens on a file preset.
+        Dim last As SearchDB = NewDatabase()
+        last.SrchArg.mEmailArg.Valid = True
+        last.SaveCriteria(last.SrchArg)
         Using f As MainForm = StartMainWindow()
             NoClone.My.MySettings.Default.ShowReports = True
             Try
