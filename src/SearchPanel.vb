@@ -685,19 +685,14 @@ Public Class SearchPanel
             OnNonMP3(sender, e)
         End If
 
-        If gSearchDB Is Nothing Then
-            gSearchDB = New SearchDB(False)
-            ' The last run's criteria, e-mail ones say, stay stored for Load last session; the
-            ' search takes the file definition shown.
-            gSearchDB.SrchArg.mEmailArg.Valid = False
-            mdlgDefine.ModifySearchArgs(gSearchDB.SrchArg)
-        Else
-            ' Marks the mail part of the criteria invalid, then applies the new file definition
-            ' and saves it.
-            gSearchDB.SrchArg.mEmailArg.Valid = False
-            mdlgDefine.ModifySearchArgs(gSearchDB.SrchArg)
-            gSearchDB.SaveCriteria(gSearchDB.SrchArg)
-        End If
+        Dim Opened As Boolean = gSearchDB Is Nothing
+        If Opened Then gSearchDB = New SearchDB(False)
+        ' Marks the mail part of the criteria invalid, then applies the new file definition
+        ' and saves it. A database opened here keeps the last run's stored criteria, e-mail ones
+        ' say, for Load last session; the search still takes the file definition shown.
+        gSearchDB.SrchArg.mEmailArg.Valid = False
+        mdlgDefine.ModifySearchArgs(gSearchDB.SrchArg)
+        If Not Opened Then gSearchDB.SaveCriteria(gSearchDB.SrchArg)
 
 
     End Sub
