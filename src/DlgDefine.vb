@@ -53,7 +53,10 @@ Public Class DlgDefine
             'if search Duplicate MP3 is on.
 
 
-            .SimilarContent = ChkSimilar.Checked
+            ' The radio, as ModifySearchArgs reads it: the hidden box is not cleared by a preset
+            ' whose content box was already ticked.
+            .SimilarContent = RadSimilar.Checked
+            .Similarity = CInt(TxtSim.Text)
 
 
             With My.Settings
@@ -118,6 +121,15 @@ Public Class DlgDefine
         Catch ex As Exception
             MsgBox(My.Resources.DialogMessage.DD_InvalidMax)
             txtMaxSz.Focus()
+            Exit Sub
+        End Try
+
+        ' The similarity is read with CInt when the settings and arguments are written below.
+        Try
+            Dim Sim As Integer = CInt(TxtSim.Text)
+        Catch ex As Exception
+            MsgBox(String.Format(My.Resources.DialogMessage.DMF_FieldInvalid, "Similarity"))
+            TxtSim.Focus()
             Exit Sub
         End Try
 
@@ -347,9 +359,9 @@ Public Class DlgDefine
 
         If FirstLoad Then
             ' Runs after the preset handler has filled the controls, so stored criteria override
-            ' the preset. Custom reads My.Settings; every other preset reads gSearchDB when it
-            ' exists.
-            LoadSettings((LstPredefined.SelectedIndex = DefineType.Custom))
+            ' the preset. Custom (list index 8, which the preset handler maps to DefineType.Custom)
+            ' reads My.Settings; every other preset reads gSearchDB when it exists.
+            LoadSettings((searchOption = DefineType.Custom))
             FirstLoad = False
         End If
         ' Setting checkboxes and radios in New, in the preset handler and in LoadSettings raises

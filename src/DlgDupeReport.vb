@@ -13,6 +13,7 @@ Public Class DlgDupeReport
 
         Dim dlg As DlgTellFriend = New DlgTellFriend(CInt(Label_NumberOfFiles.Text), FormatFileSize(mtotalsize), LabelAction.Text, False)
 		dlg.ShowDialog()
+		dlg.Dispose()
 
 
         Me.Close()

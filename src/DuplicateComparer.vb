@@ -288,7 +288,7 @@ Public Class DuplicateComparer
                             FileSize2 = ""
                         End Try
                         ts = Now - startTime
-                        seconds = ts.Seconds
+                        seconds = ts.TotalSeconds
                         If nPercentComplete > 0 Then
                             ' Remaining time is elapsed / percent * (100 - percent); for example,
                             ' 20 s at 25% gives 60 s.
@@ -399,9 +399,11 @@ Public Class DuplicateComparer
     End Sub
     ''' <summary>
     ''' Idx serves both as the buffer index and as the row position in dtResult.Rows, so rows must
-    ''' stay in Idx order; the renumbering at the end keeps that after removals.
+    ''' stay in Idx order; the renumbering at the end keeps that after removals. Files join only
+    ''' within the group they start the page in, and after the first page a file at -1 (unlike
+    ''' every other file on an earlier page) joins none.
     ''' </summary>
-    Private Sub CompareFileBuffer1(ByRef dtResult As DataTable, ByRef buf()() As Byte, ByRef d As Long)
+    Private Sub CompareFileBuffer1(ByRef dtResult As DataTable, ByRef buf()() As Byte, ByRef d As Long, Optional ByVal FirstPage As Boolean = True)
         'In here, we try to implement a faster method of CompareFileBuffer
         Dim i As Integer
         Dim j As Integer
@@ -414,6 +416,10 @@ Public Class DuplicateComparer
 
 
         rows = dtResult.Select()
+        Dim Before(rows.Length - 1) As Object
+        For i = 0 To rows.Length - 1
+            Before(i) = dtResult.Rows(i)("DupeGroupID")
+        Next
         With dtResult
             i = 0
             While rows.Length > i
@@ -421,7 +427,7 @@ Public Class DuplicateComparer
                 first = CInt(rows(i)("Idx"))
                 For j = i + 1 To rows.Length - 1
                     second = CInt(rows(j)("Idx"))
-                    If CompareByteArray(buf(first), buf(second)) = 0 Then
+                    If CompareByteArray(buf(first), buf(second)) = 0 AndAlso Before(first).Equals(Before(second)) AndAlso (FirstPage OrElse Before(first) <> NotDupe) Then
                         breaked = True
                         If IsDBNull(dtResult.Rows(first)("DupeGroupID")) Then
                             .Rows(first)("DupeGroupID") = d
@@ -506,7 +512,7 @@ Public Class DuplicateComparer
             For Each dt_row2 In dtResult.Rows
                 buf(dt_row2("Idx")) = readers(dt_row2("Idx")).ReadBytes(PageSize)
             Next
-            CompareFileBuffer1(dtResult, buf, d)
+            CompareFileBuffer1(dtResult, buf, d, j = 1)
         Next
         For i = 0 To nRows - 1
             readers(i).Close()
@@ -680,6 +686,12 @@ Public Class DuplicateComparer
 
         Catch ex As Exception
             AppLogHelper.LogException(ex, "")
+            ' A file that cannot be read leaves no group: the leader indexes above are not yet
+            ' group IDs. The files opened so far are closed.
+            For iCount = 0 To SrchResult.Length - 1
+                SrchResult(iCount).SameAs = -1
+                If streams IsNot Nothing AndAlso streams(iCount) IsNot Nothing Then streams(iCount).Close()
+            Next
         End Try
 
     End Sub
@@ -711,7 +723,7 @@ Public Class DuplicateComparer
         BlockSz = CType((Len(StrIn1) / CharCnt), Integer)
 
         For BlkCount = 1 To CharCnt
-            If Mid(StrIn1, BlockSz * BlkCount, BlockSz) = Mid(StrIn2, BlockSz * BlkCount, BlockSz) Then
+            If Mid(StrIn1, BlockSz * (BlkCount - 1) + 1, BlockSz) = Mid(StrIn2, BlockSz * (BlkCount - 1) + 1, BlockSz) Then
                 FuzzyScore = CType(FuzzyScore + 1, Short)
             End If
         Next
@@ -808,7 +820,11 @@ Public Class DuplicateComparer
                     End If
 
                 Catch ex As Exception
+                    ' A file that cannot be read ends the window before it: its empty slot is
+                    ' dropped, and as the first of the next window it is passed over (k = 0).
                     AppLogHelper.LogException(ex, "")
+                    If k = 0 Then i += 1 Else Array.Resize(bgArray, k)
+                    breakout = True
                 End Try
             End While
             breakout = False

@@ -38,9 +38,9 @@ Public Class ExportHelper
             End If
         Catch ex As Exception
             ExpHelper.ErrorReport(ex, "")
-            ' On failure the renamed original is moved back to Path.
+            ' On failure the renamed original is moved back to Path, over what the export left.
             If My.Computer.FileSystem.FileExists(BackupPath) Then
-                My.Computer.FileSystem.RenameFile(BackupPath, Path)
+                My.Computer.FileSystem.MoveFile(BackupPath, Path, True)
             End If
         End Try
     End Sub

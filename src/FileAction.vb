@@ -47,7 +47,8 @@ Public Class FileAction 'Delete Files
 
     ''' <summary>
     ''' Returns the source folder relative to the shared prefix. For example, with dest "c:\out" and
-    ''' source "c:\data\pics" the common part is "c:\", which gives "data\pics".
+    ''' source "c:\data\pics" the common part is "c:\", which gives "data\pics"; with dest
+    ''' "c:\data\backup" it is "c:\data\", which gives "pics".
     ''' </summary>
     Private Function GetRelativeFolder(ByVal Folder1 As String, ByVal Folder2 As String) As String
         Dim CommonFolder As String = GetCommonParentFolder(Folder1, Folder2)
@@ -60,12 +61,8 @@ Public Class FileAction 'Delete Files
         Else
             Dim StringToRemove As String = ""
 
-            ' The longer of the two strings is taken as the folder lying below the shared part.
-            If Folder1.Length > Folder2.Length Then
-                StringToRemove = Folder1.Replace(CommonFolder, "")
-            Else
-                StringToRemove = Folder2.Replace(CommonFolder, "")
-            End If
+            ' The source (Folder2) is what lies below the shared part, whichever is longer.
+            StringToRemove = Folder2.Replace(CommonFolder, "")
             If StringToRemove.StartsWith("\") Then
                 Return StringToRemove.Substring(1)
             Else
@@ -91,8 +88,9 @@ Public Class FileAction 'Delete Files
                         My.Computer.FileSystem.DeleteDirectory(FolderPath, FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
                     End If
                 End If
-            Catch ex As System.IO.IOException
-                ' The non-empty case is recognised by its English message text.
+            Catch ex As Exception
+                ' Any failure, such as a folder without access, passes on to the next folder. The
+                ' non-empty case is recognised by its English message text.
                 If ex.Message.IndexOf("The directory is not empty.") <> -1 Then
                     FailedToRemoveNonEmptyDir = True
                 End If
@@ -151,10 +149,10 @@ Public Class FileAction 'Delete Files
                     Catch ex As Exception
 
                     End Try
-                    If ReplaceShortCut Then
-                        ' The shortcut is left at the old location with the extension swapped for
-                        ' ".lnk", so "c:\a\b.txt" becomes "c:\a\b.lnk".
-                        ShellShortcut.CreateShortCut(NewPath, OldPath.Substring(0, OldPath.LastIndexOf(".")) & ".lnk")
+                    If ReplaceShortCut And System.IO.File.Exists(NewPath) Then
+                        ' The shortcut to a moved file is left at the old location with the
+                        ' extension swapped for ".lnk", so "c:\a\b.txt" becomes "c:\a\b.lnk".
+                        ShellShortcut.CreateShortCut(NewPath, IO.Path.ChangeExtension(OldPath, ".lnk"))
                     End If
                 End If
                 ' Ids of files still at their old path are collected and passed to
@@ -426,9 +424,9 @@ Public Class FileAction 'Delete Files
             Dim FirstFile As Boolean = True
             ' Determine the reference file (first priority: unmarked file)
             FirstFilePath = mSearchDB.GetOneUnMarkedFiles(GroupID)
-            ' With an unmarked reference found, every accepted file becomes a candidate for
-            ' replacement.
-            If FirstFilePath <> "" Then FirstFile = False
+            ' With an unmarked reference found on disk, every accepted file becomes a candidate
+            ' for replacement.
+            If FirstFilePath <> "" And My.Computer.FileSystem.FileExists(FirstFilePath) Then FirstFile = False
 
             While DgrGetAllFileInGroup.Read()
                 Try
@@ -449,18 +447,21 @@ Public Class FileAction 'Delete Files
                         End If
                     End If
 
-                    If FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified Then
+                    ' A file gone since the scan is passed over: it can be neither the reference
+                    ' nor replaced.
+                    If (FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified) And My.Computer.FileSystem.FileExists(FilePath) Then
                         If FirstFile Then
                             'Reference
                             FirstFilePath = FilePath
                         Else
                             If DgrGetAllFileInGroup.Item("Marked") = True Then ' Only replace marked files (not reference file)
                                 ' Create shortcut
-                                ShellShortcut.CreateShortCut(FirstFilePath, FilePath.Substring(0, FilePath.LastIndexOf(".")) & ".lnk")
-                                TotalNumFile += 1
-                                TotalFileSize += DgrGetAllFileInGroup.Item("FileSize")
+                                ShellShortcut.CreateShortCut(FirstFilePath, IO.Path.ChangeExtension(FilePath, ".lnk"))
                                 Try
                                     My.Computer.FileSystem.DeleteFile(FilePath, FileIO.UIOption.OnlyErrorDialogs, AllowUndo)
+                                    ' Counted only once the file is gone.
+                                    TotalNumFile += 1
+                                    TotalFileSize += DgrGetAllFileInGroup.Item("FileSize")
                                 Catch ex As Exception
                                     'noop
                                 End Try

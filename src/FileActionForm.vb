@@ -134,23 +134,23 @@ ErrorHandler:
         If mSearchDB IsNot Nothing Then
             'Get marked files
             lblMsg.Text &= vbNewLine & String.Join(vbNewLine, mSearchDB.GetMarkedFiles(mPrevSize))
-        End If
 
 
-        NumberOfMarkedFiles = mSearchDB.GetNumberOfMarkedFile
+            NumberOfMarkedFiles = mSearchDB.GetNumberOfMarkedFile
 
 
 
-        ' The literal 10 here must stay equal to mPrevSize, because the first mPrevSize names are
-        ' already listed above. For example, 25 marked files give "and 15 more", followed by those
-        ' 15 names. 1500 marked files give "and 1490 more", but only 1000 of those names are
-        ' listed.
-        If NumberOfMarkedFiles > 10 Then
-            'add right number of not show items 
-            lblMsg.Text &= vbNewLine & String.Format(My.Resources.DialogMessage.FAF_AndMoreFile, NumberOfMarkedFiles - 10) & vbNewLine
-            'add max 1000 more items
-            lblMsg.Text &= vbNewLine & String.Join(vbNewLine, mSearchDB.GetMarkedFiles(-1), mPrevSize, _
-                                                   CInt(IIf(NumberOfMarkedFiles - 10 > 1000, 1000, NumberOfMarkedFiles - 10)))
+            ' The literal 10 here must stay equal to mPrevSize, because the first mPrevSize names are
+            ' already listed above. For example, 25 marked files give "and 15 more", followed by those
+            ' 15 names. 1500 marked files give "and 1490 more", but only 1000 of those names are
+            ' listed.
+            If NumberOfMarkedFiles > 10 Then
+                'add right number of not show items 
+                lblMsg.Text &= vbNewLine & String.Format(My.Resources.DialogMessage.FAF_AndMoreFile, NumberOfMarkedFiles - 10) & vbNewLine
+                'add max 1000 more items
+                lblMsg.Text &= vbNewLine & String.Join(vbNewLine, mSearchDB.GetMarkedFiles(-1), mPrevSize, _
+                                                       CInt(IIf(NumberOfMarkedFiles - 10 > 1000, 1000, NumberOfMarkedFiles - 10)))
+            End If
         End If
 
 
@@ -243,11 +243,8 @@ ErrorHandler:
 
                     BackgroundWorker1.RunWorkerAsync(oArgs)
                     Me.mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeCopy)
+                    ' DoWork opens the destination folder when asked to, as for a move.
                     mdlgActionProgress.ShowDialog()
-
-                    If bOpenDestFolder Then
-                        Process.Start(sDestFolder)
-                    End If
 
                 Case enumOpType.OpTypeDel
                     ' Deleting more than 100 files needs the user to type the exact count. A wrong
@@ -419,6 +416,8 @@ Handles BackgroundWorker1.RunWorkerCompleted
             mdlgActionProgress.Dispose()
         End If
 
+        ' An exception that ended the work is logged, so the dialog below counts it, and named.
+        If e.Error IsNot Nothing Then AppLogHelper.LogException(e.Error, "")
         AppLogHelper.LogFileActionComplete()
 
         ' Closing the progress dialog returns control from its ShowDialog in OKButton_Click once
@@ -427,8 +426,8 @@ Handles BackgroundWorker1.RunWorkerCompleted
 
         ' A zero count shows only a completion message and no space-saving report. Move and copy
         ' pass no totals to FileAction, so they never add to the count.
-        If TotalNumFile = 0 Then
-            Dim obj As New DlgError("File Action Complete")
+        If TotalNumFile = 0 Or e.Error IsNot Nothing Then
+            Dim obj As New DlgError(If(e.Error Is Nothing, "File Action Complete", e.Error.Message))
             obj.ShowDialog()
         Else
             Dim sTitle As String

@@ -8,8 +8,8 @@ Public Class MailActionForm
     Private mDlgProgress As DlgMailActionProgress
 
     Private Sub RadMoveToFolder_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadMoveToFolder.CheckedChanged
-        TxtPath.Enabled = RadMoveToFolder.Enabled
-        BtnBrowse.Enabled = RadMoveToFolder.Enabled
+        TxtPath.Enabled = RadMoveToFolder.Checked
+        BtnBrowse.Enabled = RadMoveToFolder.Checked
 
     End Sub
 
@@ -25,14 +25,16 @@ Public Class MailActionForm
         Dim lRet As Boolean
 
         lRet = CtrlValidate()
-        If lRet Then
+        ' While the worker runs, the progress dialog is up and OK starts nothing more.
+        If lRet And Not BGWMailAction.IsBusy Then
             DoMailAction()
         End If
     End Sub
 
     Private Function CtrlValidate() As Boolean
         ' A folder picked with Browse has already set MoveEntryID, so the typed path is looked up
-        ' only when nothing was picked. Once found, it is reused on the next OK.
+        ' only when nothing was picked or the path was edited since. Once found, it is reused on
+        ' the next OK.
         If RadMoveToFolder.Checked And MoveEntryID = "" Then
             MoveEntryID = mOLHelper.GetFoldersEntryID(TxtPath.Text, mOLHelper.OLNS.Folders)
             If MoveEntryID = "" Then
@@ -191,6 +193,11 @@ Public Class MailActionForm
         End If
     End Sub
 
+    Private Sub TxtPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPath.TextChanged
+        ' A folder typed after Browse is looked up again by its path in CtrlValidate.
+        MoveEntryID = ""
+    End Sub
+
     Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
@@ -205,6 +212,11 @@ Public Class MailActionForm
 
     Private Sub BGWMailAction_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BGWMailAction.RunWorkerCompleted
         mDlgProgress.Close()
+        ' A failed run is reported and leaves this form open: the caller is not told it is done.
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

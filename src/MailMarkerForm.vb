@@ -32,6 +32,11 @@ Public Class MailMarkerForm
       
     End Sub
 
+    Private Sub TxtFolder_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtFolder.TextChanged
+        ' A folder typed after Browse is looked up again by its path in DoMailMark.
+        mFolderEntryID = ""
+    End Sub
+
     Private Sub BtnAllExceptOne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAllExceptOne.Click
         ' Earlier marks are cleared first, so only this rule's result remains.
         gSearchDB.ClearMarks()

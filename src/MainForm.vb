@@ -196,8 +196,11 @@ Public Class MainForm
                         Url = IIf(My.Settings.Edition = "H", "http://download.example/noclone-home.exe", "http://download.example/noclone-enterprise.exe")
                         System.Diagnostics.Process.Start(Url)
                         ' Closing still goes through MainForm_FormClosing, so a quit confirmation
-                        ' can keep the application open.
-                        Me.Close()
+                        ' can keep the application open. It runs on the window's own thread.
+                        OnUIThread(Function()
+                                       Me.Close()
+                                       Return True
+                                   End Function)
                         Exit Sub
                     Else
                         ' The 14-day window in the check above is counted from this date.
@@ -250,13 +253,13 @@ Public Class MainForm
 
             End Try
             ' An empty or "null" first argument skips loading a session but keeps any source
-            ' option. SavePath then stays empty, so the first Save asks for a file name.
+            ' option. SavePath then stays empty, so the first Save asks for a file name; only a
+            ' session that loads sets it (LoadSession).
             If DBPath <> "" And DBPath <> "null" Then
                 LoadSession(DBPath, True)
             Else
                 Return 1
             End If
-            SavePath = DBPath
             Return 1
         Else
             Return 0
@@ -474,8 +477,8 @@ Public Class MainForm
                         ' When system files are protected, Program Files and the Windows folder
                         ' are appended as "\*.*" patterns. The whole list then becomes
                         ' ExclFolders.
-                        If Not .Contains(PF86) Then .Add(PF86 & "\*.*")
-                        If Not .Contains(Windir) Then .Add(Windir & "\*.*")
+                        If Not .Contains(PF86 & "\*.*") Then .Add(PF86 & "\*.*")
+                        If Not .Contains(Windir & "\*.*") Then .Add(Windir & "\*.*")
                     End With
                 End If
                 ' An empty exclusion list gives a zero-length array here.
@@ -583,10 +586,10 @@ Public Class MainForm
         StatusProgress.Visible = False
 
         AppLogHelper.LogSearchComplete()
-        ' lblReport's current text serves as the format string, with {0} filled by the logged
-        ' error count.
-        mReportPanel.lblReport.Text = String.Format(mReportPanel.lblReport.Text, AppLogHelper.GetNumOfError)
+        ' The report's text, made anew for this search, serves as the format string, with {0}
+        ' filled by the logged error count.
         mReportPanel.RefreshSearchCriteria(MySearchArgs)
+        mReportPanel.lblReport.Text = String.Format(mReportPanel.lblReport.Text, AppLogHelper.GetNumOfError)
         mReportPanel.Refresh()
         mMainSearchPanel.BtnSearch.Enabled = True
 
@@ -934,6 +937,11 @@ Public Class MainForm
     End Sub
 
     Public Sub OnRightClick(ByVal location As Point, ByVal path As String, ByVal Filename As String)
+        ' The file entries that OnMailRightClick turns off come back (the preview toggle as the
+        ' edition allows it).
+        CMSResult.Items(0).Enabled = Not My.Settings.IsFreeEdition
+        CMSResult.Items(3).Enabled = True
+        CMSResult.Items(5).Enabled = True
         CMSResult.Show(location)
         HiddenPath = path
         Hiddenfilename = Filename
@@ -1381,9 +1389,9 @@ Public Class MainForm
             ' also offered when mail items are marked.
             EnableMark = gSearchDB.GetNumberOfMarkedFile > 0 And pnlResult.dgvResult.RowCount > 0
         End If
-        MoveToolStripMenuItem.Enabled = EnableMark Or gSearchDB.GetNumberOfMarkedMail > 0
+        MoveToolStripMenuItem.Enabled = EnableMark OrElse (gSearchDB IsNot Nothing AndAlso gSearchDB.GetNumberOfMarkedMail > 0)
         CopyToolStripMenuItem.Enabled = EnableMark And Not My.Settings.IsFreeEdition
-        SaveSpaceToolStripMenuItem.Enabled = EnableMark Or gSearchDB.GetNumberOfMarkedMail > 0
+        SaveSpaceToolStripMenuItem.Enabled = EnableMark OrElse (gSearchDB IsNot Nothing AndAlso gSearchDB.GetNumberOfMarkedMail > 0)
     End Sub
 
     Private Sub DefinereportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinereportToolStripMenuItem.Click

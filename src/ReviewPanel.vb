@@ -55,7 +55,10 @@ Public Class ReviewPanel
     End Sub
 
     Public Sub ClearContent()
-        PanelContent.Controls.Clear()
+        ' Disposing a preview takes it off the panel and frees its window.
+        Do While PanelContent.Controls.Count > 0
+            PanelContent.Controls(0).Dispose()
+        Loop
     End Sub
 
     Public Sub InsertControl(ByVal PicPath As String, ByVal Filename As String, ByVal offset As Integer)

@@ -225,9 +225,10 @@ Public Class SearchDB
             ' The builder must exist before Update so the adapter can generate insert and
             ' update commands from its select.
             Dim builder2 As New OleDbCommandBuilder(Me.mAdpFolders)
-            ' Only a copy of the changes is written and accepted; the rows in FilesDS keep
-            ' their Added state.
+            ' A copy of the changes is written; the row written here is then accepted, so a
+            ' later call does not write it again.
             Me.mAdpFolders.Update(FilesDS.Tables("Folders").GetChanges)
+            drItem.AcceptChanges()
             If Me.mIsFolders1stRefill = True Then
                 ' Reads the first database row of Folders into FilesDS, once per instance.
                 Me.mAdpFolders.Fill(FilesDS, 0, 1, "Folders")
@@ -621,16 +622,17 @@ Public Class SearchDB
         End If
 
         If FileNamePattern.Trim <> "" Then
-            ' Patterns are separated by ";" and ORed. Quotes are doubled, "*" becomes "%", and
-            ' "_" becomes "[_]" so an underscore in a name matches literally. For example,
-            ' "*.tmp;a_b*" becomes FileName like '%.tmp' or FileName like 'a[_]b%'.
+            ' Patterns are separated by ";" and ORed in parentheses, so the other conditions
+            ' hold for each. Quotes are doubled, "*" becomes "%", and "_" becomes "[_]" so an
+            ' underscore in a name matches literally. For example, "*.tmp;a_b*" becomes
+            ' (FileName like '%.tmp' or FileName like 'a[_]b%').
             Dim Str() As String = FileNamePattern.Split(";")
             Dim i As Integer
 
             For i = 0 To Str.Length - 1
                 Str(i) = "FileName like '" & Str(i).Replace("'", "''").Replace("*", "%").Replace("_", "[_]").Trim & "'"
             Next
-            WhereSQL(TotalWhere) = String.Join(" or ", Str)
+            WhereSQL(TotalWhere) = "(" & String.Join(" or ", Str) & ")"
             TotalWhere += 1
         End If
 
@@ -722,8 +724,9 @@ Public Class SearchDB
         End If
 
         If TotalUpdateQuery > 0 Then
-            ' The UpdateQuery parts are ORed because a file in any rescue set is kept.
-            SQL3 += " where " & String.Join(" or ", UpdateQuery, 0, TotalUpdateQuery) & IIf(mFilter = "", "", " and " & mFilter)
+            ' The UpdateQuery parts are ORed because a file in any rescue set is kept; the
+            ' parentheses keep mFilter for each of them.
+            SQL3 += " where (" & String.Join(" or ", UpdateQuery, 0, TotalUpdateQuery) & ")" & IIf(mFilter = "", "", " and " & mFilter)
         Else
             SQL3 += IIf(mFilter = "", "", " where " & mFilter)
         End If
@@ -1120,9 +1123,9 @@ Public Class SearchDB
         Dim Conn As OleDbConnection = ConnectObj()
         Dim Cmd1 As OleDbCommand = New OleDbCommand(SQL, Conn)
 
-        ' The caller owns the reader. Its connection is not closed here, and because
-        ' CommandBehavior.CloseConnection is not used, it stays open after the reader closes.
-        GetMarkedFilesReader = Cmd1.ExecuteReader
+        ' The caller owns the reader. Its connection is not closed here; it closes with the
+        ' reader.
+        GetMarkedFilesReader = Cmd1.ExecuteReader(CommandBehavior.CloseConnection)
 
     End Function
 
@@ -1305,10 +1308,10 @@ Public Class SearchDB
         DT = New DataTable
         Adapter.Fill(DT)
 
-        ' ReDim takes the upper bound, so the array has one slot more than the count. With 3
-        ' marked files it has 4 entries and the last stays Nothing, so callers must skip
+        ' ReDim takes the upper bound, so the array has one slot more than the rows read. With
+        ' 3 marked files it has 4 entries and the last stays Nothing, so callers must skip
         ' Nothing entries.
-        ReDim retStr(IIf(n = -1, GetNumberOfMarkedFile(), n))
+        ReDim retStr(IIf(n = -1, DT.Rows.Count, n))
 
         For Each Rec In DT.Rows
             retStr(counter) = My.Computer.FileSystem.CombinePath(CStr(Rec("FolderPath")), CStr(Rec("FileName")))
@@ -3136,7 +3139,8 @@ Public Class SearchDB
 
         Tab = FilesDS.Tables("Files")
 
-        Rec = Tab.Rows.Find(FileID)
+        ' The key is (FileName, FolderID), so the row is found by its FileID column.
+        Rec = Tab.Select("FileID=" & FileID)(0)
         Rec("NTFSIndexHigh") = IndexHigh
         Rec("NTFSIndexLow") = IndexLow
         Rec("NTFSNumOfLinks") = NumberOfLinks

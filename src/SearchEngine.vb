@@ -185,8 +185,11 @@ Public Class SearchEngine
         ' be initialized before the scan starts and uninitialized only after it ends.
         wrapper = New MAPIPROPLib.MAPIPropWrapper
         wrapper.Initialize()
-        EmailDirRecSearch(mOLHelper.EntryID2MAPIFolder(EntryID), IsTarget, EntryID, SubFolder) 'start scaninng
-        wrapper.Uninitialize()
+        Try
+            EmailDirRecSearch(mOLHelper.EntryID2MAPIFolder(EntryID), IsTarget, EntryID, SubFolder) 'start scaninng
+        Finally
+            wrapper.Uninitialize()
+        End Try
 
     End Sub
     ''' <summary>
@@ -267,14 +270,15 @@ Public Class SearchEngine
 
     ''' <summary>
     ''' This matches the lowercased folder part of each entry as a prefix of StrTarget. For
-    ''' example, "c:\data\*.*" yields "c:\data", which is also a prefix of "c:\database\*.*".
-    ''' StrTarget must also end in "*.*". The loop does not stop at the first match.
+    ''' example, "c:\data\*.*" yields "c:\data", which is also a prefix of "c:\database". Only
+    ''' whole-folder entries (ending in "*.*") count, and file patterns without a folder are
+    ''' left to GetFileExclusionList. The loop does not stop at the first match.
     ''' </summary>
     Private Function PathContain(ByVal StrColl As Specialized.StringCollection, ByVal StrTarget As String) As Boolean
         Dim s As String
         PathContain = False
         For Each s In StrColl
-            If StrTarget.ToLower.IndexOf(s.Substring(0, s.LastIndexOf("\")).ToLower) = 0 And StrTarget.ToLower.Substring(StrTarget.LastIndexOf("\") + 1) = "*.*" Then
+            If s.IndexOf("\") >= 0 AndAlso StrTarget.ToLower.IndexOf(s.Substring(0, s.LastIndexOf("\")).ToLower) = 0 And s.Substring(s.LastIndexOf("\") + 1) = "*.*" Then
                 PathContain = True
             End If
         Next
@@ -414,8 +418,9 @@ Public Class SearchEngine
                             Filepath = Path.GetFileName(sFile)
                             Dim TmpExcludeFile As Boolean = False
                             For Each TmpExcl In TmpExclFileTypes
-                                ' A file matching any exclusion pattern is excluded.
-                                If Filepath Like TmpExcl Then TmpExcludeFile = True
+                                ' A file matching any exclusion pattern is excluded. The patterns
+                                ' are lower case, as DlgExclusion stores them.
+                                If Filepath.ToLower Like TmpExcl Then TmpExcludeFile = True
                             Next
                             'get file info and add the file to the table, and only files under the master folders is added
                             Dim FileInfoVariable As New System.IO.FileInfo(sFile)

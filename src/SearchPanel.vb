@@ -159,8 +159,8 @@ Public Class SearchPanel
                     WindowsDir = Environment.GetEnvironmentVariable("SystemRoot").ToLower()
                 End If
 
-                If txtPath.Text.ToLower.IndexOf(My.Computer.FileSystem.SpecialDirectories.ProgramFiles.ToLower()) = 0 Or _
-                txtPath.Text.ToLower.IndexOf(WindowsDir) = 0 Then
+                If sPath.ToLower.IndexOf(My.Computer.FileSystem.SpecialDirectories.ProgramFiles.ToLower()) = 0 Or _
+                sPath.ToLower.IndexOf(WindowsDir) = 0 Then
                     If mdlgExclusion Is Nothing OrElse mdlgExclusion.chkProtectSystemFiles.Checked = True Then
                         If MsgBox(My.Resources.DialogMessage.SP_SystemFolderProtected, MsgBoxStyle.Information Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             If mdlgExclusion Is Nothing Then
@@ -243,7 +243,7 @@ Public Class SearchPanel
                     If lstPath.Items(i).Tag = "network" Then
                         NetPathCount += 1
                     End If
-                    If String.Compare(lstPath.Items(i).Text, polishedPath & txtExt.Text, True) = 0 Then
+                    If String.Compare(lstPath.Items(i).Text, strNewPath, True) = 0 Then
                         Exit Sub
                     End If
                 End If
@@ -354,6 +354,11 @@ Public Class SearchPanel
             MsgBox(ex.Message)
         End Try
     End Sub
+    Private Sub txtPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPath.TextChanged
+        ' A folder typed after Browse gets its own EntryID, looked up by its path in AddPath.
+        txtPath.Tag = ""
+    End Sub
+
     Private Sub txtPath_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtPath.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.All

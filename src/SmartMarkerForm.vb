@@ -53,6 +53,8 @@ ErrHandler:
     End Function
     Private Sub cmdMark_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMark.Click
         Try
+            ' A run still busy keeps its wait dialog, and this click starts nothing.
+            If BGWorkMark.IsBusy Then Exit Sub
             BGWorkFillFolders.CancelAsync()
             dlgM = New DlgMarking(My.Resources.DialogMessage.DM_Smarker, My.Resources.DialogMessage.DM_WaitWhileMarking)
             dlgM.Show()
@@ -335,14 +337,13 @@ ErrHandler:
         Next
         mSearchDB.UpdateFoldersToMark()
 
-        ' Folder or pattern marking without the safety option asks first. Answering Yes ends the
-        ' work here with nothing marked, and the dialog still closes with OK.
+        ' Folder or pattern marking without the safety option asks first. Answering Yes turns the
+        ' safety option on, so one file of each group is left unmarked below.
         If (IsOK = True Or MarkArg.PatternText <> String.Empty) And MarkArg.NotMarkAll = False Then
             If MsgBox(My.Resources.DialogMessage.SM_MarkAll1 + vbCrLf + _
                           My.Resources.DialogMessage.SM_MarkAll2 + vbCrLf + _
                           My.Resources.DialogMessage.SM_MarkAll3, MsgBoxStyle.YesNo Or MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
                 MarkArg.NotMarkAll = True
-                Exit Sub
             End If
         End If
 
@@ -388,6 +389,12 @@ ErrHandler:
 
 
     Private Sub BGWorkMark_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BGWorkMark.RunWorkerCompleted
+        ' A failed run is reported and leaves this dialog open: the caller is not told it marked.
+        If e.Error IsNot Nothing Then
+            dlgM.Close()
+            MsgBox(e.Error.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
         dlgM.Close()
         Me.Close()

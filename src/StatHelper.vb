@@ -87,7 +87,7 @@ Public Class StatHelper
         ValidateXML()
         Dim mdt As New Stat.DtMonthlyStatDataTable
         mdt.ReadXml(MonthlyXMLPath)
-        mdt.Rows(0)(ItemType.Month) += Month
+        mdt.Rows(0)(ItemType.Month) = Month
         mdt.WriteXml(MonthlyXMLPath)
         mdt.Dispose()
     End Sub

@@ -1,9 +1,10 @@
 Public Class testform
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim ofd As New OpenFileDialog
-        ofd.ShowDialog()
-        TextBox1.Text = ofd.FileName
+        Using ofd As New OpenFileDialog
+            ofd.ShowDialog()
+            TextBox1.Text = ofd.FileName
+        End Using
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

@@ -352,6 +352,10 @@ Namespace Global.System.Data.OleDb
             Return CType(ExecuteDbDataReader(CommandBehavior.Default), OleDbDataReader)
         End Function
 
+        Public Shadows Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
+            Return CType(ExecuteDbDataReader(behavior), OleDbDataReader)
+        End Function
+
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
             Dim export As JetSql.Export = Nothing
             Dim list As List(Of String) = Statements(export)
@@ -364,11 +368,15 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Function ExecuteOne(ByVal sql As String, ByVal behavior As CommandBehavior) As OleDbDataReader
+            Dim reader As OleDbDataReader
             Using cmd As SqliteCommand = Inner(sql)
                 Using r As SqliteDataReader = cmd.ExecuteReader(behavior And Not CommandBehavior.CloseConnection)
-                    Return New OleDbDataReader(r, behavior)
+                    reader = New OleDbDataReader(r, behavior)
                 End Using
             End Using
+            ' The rows are read in full, so the connection that the reader is to close closes now.
+            If (behavior And CommandBehavior.CloseConnection) <> 0 Then mConnection.Close()
+            Return reader
         End Function
     End Class
 
