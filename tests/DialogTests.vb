@@ -22,6 +22,31 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub DefinitionDialogKeepsItsSettingsAndCustomOpensWithThem()
+        NewDatabase()
+        MainLib.gHaveScanned = False
+        ' Similar files, then Exact duplicate files, "Remember these settings", a similarity of
+        ' 70, OK; first with the similarity box empty: the message, and the dialog stays.
+        Using d As New DlgDefine(DlgDefine.DefineType.SimilarFiles, False)
+            d.LstPredefined.SelectedIndex = DlgDefine.DefineType.ExactDupesFiles
+            d.ChkRememberSetting.Checked = True
+            d.TxtSim.Text = ""
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(d, "OK_Button_Click", Nothing, EventArgs.Empty))
+            Assert.Equal(DialogResult.None, d.DialogResult)
+            d.TxtSim.Text = "70"
+            CallPrivate(d, "OK_Button_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.False(NoClone.My.MySettings.Default.SimilarContent)
+        Assert.Equal(70, NoClone.My.MySettings.Default.Similarity)
+        ' Custom opens with the remembered settings, not with the current search's.
+        MainLib.gSearchDB.SrchArg.SameFileName = True
+        Using d As New DlgDefine(DlgDefine.DefineType.Custom, False)
+            CallPrivate(d, "DlgDefine_Load", Nothing, EventArgs.Empty)
+            Assert.False(d.chkFilename.Checked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SettingsLastFromOneRunToTheNext()
         NoClone.My.MySettings.Default.UserName = "Ann"
         ' What the program's shutdown runs (SaveMySettingsOnExit).

@@ -64,15 +64,18 @@ Public Class FileActionTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub FileChangedSinceTheScanIsKeptWhenTheAnswerIsNo()
+    <Theory>
+    <InlineData(DialogResult.Abort)>
+    <InlineData(DialogResult.Cancel)>
+    Public Sub FileChangedSinceTheScanIsKeptWhenTheAnswerIsNo(ByVal answer As DialogResult)
         Using f As MainForm = StartMainWindow()
             Scan(ArgsFor(Folder))
             MainLib.gSearchDB.Mark(True, SearchDB.enumMarkDate.Newer, SearchDB.enumMarkFileNameLength.Unspecified, SearchDB.enumMarkSize.Unspecified, False, "", False)
             Dim changed As String = Path.Combine(Folder, "dupes", "a" & Tag & ".txt")
             File.SetLastWriteTime(changed, New Date(2021, 5, 5))
-            ' "The file has changed since the scan. Do you still want to process it?" No.
-            SaveSpaceInBackground(DialogResult.Abort)
+            ' "The file has changed since the scan. Do you still want to process it?" No, or the
+            ' close box.
+            SaveSpaceInBackground(answer)
             Assert.True(File.Exists(changed))
             Assert.False(File.Exists(Path.Combine(Folder, "dupes2", "b" & Tag & ".txt")))
             Assert.Equal(1, TotalNumFile)
@@ -107,6 +110,23 @@ Public Class FileActionTests
     End Sub
 
     <Fact>
+    Public Sub ShortcutReplaceKeepsACopyWhenTheFirstFileOfAGroupIsGone()
+        ' Both copies of a marked, and the one the group lists first removed since the scan.
+        Dim ids As New List(Of String), group As Integer
+        For Each row As DataRow In DB.GetUIResult(0, 100).Rows
+            If CStr(row("FileName")).StartsWith("a") Then ids.Add(CStr(row("FileID"))) : group = CInt(row("DupeGroupID"))
+        Next
+        DB.MarkSelected(True, ids.ToArray())
+        Dim listed = DB.GetAllFileInDuplicateGroup(group)
+        listed.Read()
+        Dim gone As String = Path.Combine(CStr(listed("FolderPath")), CStr(listed("FileName")))
+        File.Delete(gone)
+        Action.ReplaceByShortCut(Worker, FileIO.RecycleOption.DeletePermanently, TotalNumFile, TotalSize)
+        Dim other As String = Path.Combine(Folder, If(gone.Contains("keep"), "dupes", "keep"), "a" & Tag & ".txt")
+        Assert.Equal("first text", File.ReadAllText(other))
+    End Sub
+
+    <Fact>
     Public Sub MoveKeepsTheStructureAndRenamesOnAClash()
         Dim dest As String = NewFolder()
         WriteFile(dest, "a" & Tag & ".txt", "already there")
@@ -123,6 +143,18 @@ Public Class FileActionTests
         Assert.Equal(2, copies.Length)
         Assert.Contains(copies, Function(c) c.EndsWith(Path.Combine("dupes2", "b" & Tag & ".txt")))
         Assert.True(File.Exists(Path.Combine(Folder, "dupes", "a" & Tag & ".txt")))
+        ' Into a folder below the scanned one: the structure is the sources', not the
+        ' destination's.
+        Dim inside As String = Path.Combine(Folder, "backup")
+        Action.CopyFiles(inside, True, Worker)
+        Assert.True(File.Exists(Path.Combine(inside, "dupes", "a" & Tag & ".txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ActionDialogMadeWithNoDatabaseStillOpens()
+        Using f As New FileActionForm()
+            Assert.IsType(Of FileActionForm)(AnswerDialog(DialogResult.Cancel, Sub() f.DelFiles()))
+        End Using
     End Sub
 
     <Fact>

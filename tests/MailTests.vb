@@ -186,6 +186,26 @@ Public Class MailTests
     End Sub
 
     <Fact>
+    Public Sub EachMailFolderAddedKeepsItsOwnEntryID()
+        Using f As MainForm = StartMainWindow()
+            Dim panel As SearchPanel = FindControl(Of SearchPanel)(f)
+            panel.LstPredefined.SelectedIndex = 8
+            ' Browse, the Inbox picked, Add; then another folder typed, Add.
+            AnswerDialog(DialogResult.OK, Sub() CallPrivate(panel, "cmdBrowseFolder_Click", Nothing, EventArgs.Empty),
+                         Sub(d)
+                             Dim tree As TreeView = FindControl(Of TreeView)(d)
+                             tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Inbox")
+                         End Sub)
+            TargetButton(panel, "Add").PerformClick()
+            panel.txtPath.Text = "\\Personal Folders\Archive"
+            TargetButton(panel, "Add").PerformClick()
+            Dim ol As New OLHelper
+            Assert.Equal(ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders), panel.lstTarget.Items(0).Tag)
+            Assert.Equal(ol.GetFoldersEntryID("\\Personal Folders\Archive", ol.OLNS.Folders), panel.lstTarget.Items(1).Tag)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AMailScanThatFailsCountsAnError()
         Using f As MainForm = StartMainWindow()
             Dim panel As SearchPanel = FindControl(Of SearchPanel)(f)

@@ -4,12 +4,15 @@ Public Class MarkTests
     Private ReadOnly Folder As String = NewFolder()
     Private ReadOnly DB As SearchDB = NewDatabase()
 
-    ''' <summary>Two groups: x.txt (old, newer, newest copies) and y.txt (old and new copies).</summary>
+    ''' <summary>
+    ''' Two groups: x.txt (old, newer, newest copies) and y.txt (old and new copies); q_1.txt is in
+    ''' no group.
+    ''' </summary>
     Public Sub New()
         Dim Day As New Date(2024, 1, 1)
         For Each spec As String() In New String()() {
                 New String() {"x.txt", "x", "0"}, New String() {"long name x.txt", "x", "5"}, New String() {"a/x.txt", "x", "9"},
-                New String() {"y.txt", "yy", "3"}, New String() {"b/y.txt", "yy", "1"}}
+                New String() {"y.txt", "yy", "3"}, New String() {"b/y.txt", "yy", "1"}, New String() {"q_1.txt", "q", "2"}}
             File.SetLastWriteTime(WriteFile(Folder, spec(0), spec(1)), Day.AddDays(CInt(spec(2))))
         Next
         Scan(ArgsFor(Folder))
@@ -78,10 +81,17 @@ Public Class MarkTests
         Using f As New SmartMarkerForm(DB)
             f.Show()
             PumpWhile(Function() f.BGWorkFillFolders.IsBusy)
-            ' Advanced > Choose folders: tick "a", then Mark.
+            ' Advanced > Choose folders: tick "a", untick the safety box, then Mark. "Keep one
+            ' file of each of those groups unmarked?" Yes, on the marking thread.
             f.TvwFolders.Nodes.Find("a", True).Single().Checked = True
+            AnswerDialog(DialogResult.OK, Sub() f.chkIfAllMarked.Checked = False)
             CallPrivate(f, "cmdMark_Click", Nothing, EventArgs.Empty)
-            PumpWhile(Function() f.BGWorkMark.IsBusy)
+            PumpWhile(Function()
+                          For Each d As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                              If d.InvokeRequired AndAlso Not d.IsDisposed Then d.Invoke(Sub() d.DialogResult = DialogResult.Yes)
+                          Next
+                          Return f.BGWorkMark.IsBusy
+                      End Function)
         End Using
         Assert.Equal(New List(Of String) From {"a/x.txt"}, Marked())
     End Sub

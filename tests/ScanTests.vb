@@ -30,6 +30,12 @@ Public Class ScanTests
         WriteFile(Folder, "other/notes.txt", "other notes entirely")
         WriteFile(Folder, "docs/.hidden.txt", body)
         WriteFile(Folder, "excluded/report.txt", body)
+        ' Log files, kept out by a file pattern whatever the case of their names, and a file
+        ' with no extension in the excluded folder.
+        WriteFile(Folder, "docs/trace.LOG", "log line")
+        WriteFile(Folder, "other/trace.LOG", "log line")
+        WriteFile(Folder, "excluded/LICENSE", "licence text")
+        WriteFile(Folder, "other/LICENSE", "licence text")
         Dim words As New Text.StringBuilder
         Dim r As New Random(3)
         For i As Integer = 1 To 800
@@ -73,14 +79,15 @@ Public Class ScanTests
 
     Private Function ScanWith(ByVal preset As DlgDefine.DefineType) As List(Of String)
         Dim args As SearchEngine.SearchArgs = PresetArgs(Folder, preset)
-        args.ExclFolders = New String() {Path.Combine(Folder, "excluded").ToLower() & "\*.*"}
+        args.ExclFolders = New String() {Path.Combine(Folder, "excluded").ToLower() & "\*.*", "*.log"}
         Scan(args)
         Return Groups(DB)
     End Function
 
     <Fact>
     Public Sub ExactDuplicatesHaveTheSameContentAndExtension()
-        ' Not the .doc copy (other extension), the hidden file, the excluded folder or empty files.
+        ' Not the .doc copy (other extension), the hidden file, the excluded folder, the log
+        ' files or empty files.
         Assert.Equal(New List(Of String) From {"big.bin,big.bin", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.ExactDupesFiles))
     End Sub
 
@@ -106,6 +113,40 @@ Public Class ScanTests
         ' Without a criterion nothing is grouped: the result is one list of the files found.
         Assert.Equal(New List(Of String) From {"big.bin,big.bin,noise.bin"}, ScanWith(DlgDefine.DefineType.LargeFiles))
         Assert.Equal(New List(Of String) From {"empty1.txt,empty2.txt"}, ScanWith(DlgDefine.DefineType.ZeroSizeFile))
+    End Sub
+
+    <Fact>
+    Public Sub SimilarContentPassesOverAFileGoneSinceTheScan()
+        DB.SrchArg.Similarity = 80
+        Dim files() As DuplicateComparer.FileProp = {
+            New DuplicateComparer.FileProp With {.Path = Path.Combine(Folder, "docs/draft1.txt"), .size = 4000, .SameAs = -1},
+            New DuplicateComparer.FileProp With {.Path = Path.Combine(Folder, "docs/gone.txt"), .size = 4010, .SameAs = -1},
+            New DuplicateComparer.FileProp With {.Path = Path.Combine(Folder, "docs/draft2.txt"), .size = 4020, .SameAs = -1}}
+        Dim compare As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() Call New DuplicateComparer(DB).CompareSimilarFiles(files, 0))
+        Assert.True(compare.Wait(TimeSpan.FromSeconds(30)))
+        Assert.Equal(-1L, files(1).SameAs)
+    End Sub
+
+    <Fact>
+    Public Sub PagedContentCompareGroupsOnlyFilesEqualOnEveryPage()
+        ' Three files of three 100 KB pages: a and c the same, b other on the first page only.
+        Dim a(250000) As Byte
+        Call New Random(5).NextBytes(a)
+        Dim b As Byte() = CType(a.Clone(), Byte())
+        b(10) = CByte(b(10) Xor 1)
+        Dim t As New DataTable
+        t.Columns.Add("FolderPath")
+        t.Columns.Add("FileName")
+        t.Columns.Add("FileSize", GetType(Long))
+        t.Columns.Add("DupeGroupID", GetType(Long))
+        t.Columns.Add("Idx", GetType(Integer))
+        For Each name As String In {"a", "b", "c"}
+            File.WriteAllBytes(Path.Combine(Folder, name & ".page"), If(name = "b", b, a))
+            t.Rows.Add(Folder, name & ".page", a.Length)
+        Next
+        Call New DuplicateComparer(DB).CompareFileContent(t, 0)
+        Assert.Equal(t.Rows(0)("DupeGroupID"), t.Rows(2)("DupeGroupID"))
+        Assert.Equal(-1L, t.Rows(1)("DupeGroupID"))
     End Sub
 
     <Fact>

@@ -53,6 +53,12 @@ Public Class SearchDBTests
             Assert.Equal("FileName", sheet.GetRow(0).GetCell(2).StringCellValue)
             Assert.Equal(9.0, sheet.GetRow(1).GetCell(3).NumericCellValue)
         End Using
+        ' An export over that file which fails (here with no working database): the error is
+        ' shown, and the old file is put back.
+        MainLib.gSearchDB = Nothing
+        AnswerDialog(DialogResult.No, Sub() ExportHelper.Export(csv, ExportHelper.EnumExportType.CSV))
+        MainLib.gSearchDB = DB
+        Assert.Equal(3, File.ReadAllLines(csv).Length)
     End Sub
     <Fact>
     Public Sub FilterNarrowsTheViewBySizeAndDate()

@@ -12,6 +12,11 @@ Public Class SearchPanelTests
             panel.lstTarget.Items(0).Selected = True
             TargetButton(panel, "Remove").PerformClick()
             Assert.Equal(0, panel.lstTarget.Items.Count)
+            ' The same folder added twice to the compare list, its type a preset (music): once.
+            panel.txtExt.Text = NoClone.My.Resources.DialogMessage.SP_ItemMusic
+            CallPrivate(panel, "cmdAdd_Click", Nothing, EventArgs.Empty)
+            CallPrivate(panel, "cmdAdd_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(1, panel.lstPath.Items.Count)
         End Using
     End Sub
 

@@ -86,6 +86,8 @@ Public Class SessionTests
                 FindControl(Of SearchPanel)(f).txtPath.Text = folder
                 Dim report As Form = AnswerDialog(DialogResult.OK, Sub() SearchFromTheMenu(f))
                 Assert.IsType(Of DlgDupeReport)(report)
+                ' The report panel gives this search's error count.
+                Assert.EndsWith(String.Format(NoClone.My.Resources.DialogMessage.RP_MainReport5, 0), FindControl(Of ReportPanel)(f).lblReport.Text)
             Finally
                 NoClone.My.MySettings.Default.ShowReports = False
             End Try

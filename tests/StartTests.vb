@@ -12,6 +12,10 @@ Public Class StartTests
             ' The window takes input: the search button is enabled and the splash is gone.
             Assert.True(f.Enabled AndAlso panel.BtnSearch.Enabled)
             Assert.Equal(New Form() {f}, Application.OpenForms.Cast(Of Form).Where(Function(w) w.Visible).ToArray())
+            ' The Action menu opens with no working database too.
+            MainLib.gSearchDB = Nothing
+            CallPrivate(f, "ActionToolStripMenuItem_DropDownOpening", Nothing, EventArgs.Empty)
+            Assert.False(f.MoveToolStripMenuItem.Enabled)
             f.Close()
         End Using
     End Sub
