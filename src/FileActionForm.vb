@@ -416,7 +416,7 @@ Handles BackgroundWorker1.RunWorkerCompleted
             mdlgActionProgress.Dispose()
         End If
 
-        ' An exception that ended the work is logged, so the dialog below counts it, and named.
+        ' An exception that ended the work is logged, so the dialog below counts it and names it.
         If e.Error IsNot Nothing Then AppLogHelper.LogException(e.Error, "")
         AppLogHelper.LogFileActionComplete()
 
