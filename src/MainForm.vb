@@ -164,8 +164,9 @@ Public Class MainForm
             ' days ago is skipped at startup, while one 15 days ago triggers a check.
             If diff > Fortnight Or Not AtStartup Then
                 'did we recently check for an update - or was this call at startup
-                dlgUpdate.Show()
-                dlgUpdate.Refresh()
+                ' The wait dialog shows and closes on the window's thread, as the splash does.
+                gUIContext.Send(Sub(State) dlgUpdate.Show(), Nothing)
+                gUIContext.Send(Sub(State) dlgUpdate.Refresh(), Nothing)
                 If My.Computer.Network.IsAvailable = False Then
                     ' With RemindNoConn False, a missing network is passed over silently.
                     ' Answering No to this prompt turns further reminders off.
@@ -176,7 +177,7 @@ Public Class MainForm
                             My.Settings.RemindNoConn = False
                         End If
                     End If
-                    dlgUpdate.Close()
+                    gUIContext.Send(Sub(State) dlgUpdate.Close(), Nothing)
                     Exit Sub
                 End If
                 Dim svc As New NoCloneService.Service
@@ -189,7 +190,7 @@ Public Class MainForm
                     Else
                         msg = String.Format(My.Resources.DialogMessage.VC_Update, vbCrLf, svc.GetUpdateDetail(CurrentVersion))
                     End If
-                    dlgUpdate.Close()
+                    gUIContext.Send(Sub(State) dlgUpdate.Close(), Nothing)
                     If OnUIThread(Function() MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.MsgBoxSetForeground)) = MsgBoxResult.Yes Then
                         My.Settings.LastCheckUpdate = Now
                         Dim Url As String
@@ -197,10 +198,7 @@ Public Class MainForm
                         System.Diagnostics.Process.Start(Url)
                         ' Closing still goes through MainForm_FormClosing, so a quit confirmation
                         ' can keep the application open. It runs on the window's own thread.
-                        OnUIThread(Function()
-                                       Me.Close()
-                                       Return True
-                                   End Function)
+                        gUIContext.Send(Sub(State) Me.Close(), Nothing)
                         Exit Sub
                     Else
                         ' The 14-day window in the check above is counted from this date.
@@ -214,10 +212,10 @@ Public Class MainForm
                         MsgBox(My.Resources.DialogMessage.VC_AlreadyUpdated, MsgBoxStyle.Information + MsgBoxStyle.MsgBoxSetForeground)
                     End If
                 End If
-                dlgUpdate.Close()
+                gUIContext.Send(Sub(State) dlgUpdate.Close(), Nothing)
             End If
         Catch ex As Exception
-            dlgUpdate.Close()
+            gUIContext.Send(Sub(State) dlgUpdate.Close(), Nothing)
             AppLogHelper.LogException(ex, "")
             Exit Sub
         End Try
