@@ -77,6 +77,11 @@ Public Class SearchDBTests
         DB.ClearPaging()
         Assert.Equal(New List(Of String) From {"a.txt", "b.txt"}, Rows(DB.GetUIResult(0, 100), "FileName"))
         Assert.Equal(1L, DB.GetDupeGroupCount())
+        ' Marked files outside the view are all listed, as the file action dialog lists them.
+        DB.FilterExpression = ""
+        DB.MarkAllExceptOne()
+        DB.FilterExpression = DB.BuildFilterExpress(New SearchDB.FilterCriteria With {.MinFileSize = 1000, .MaxFileSize = -1})
+        Assert.Equal(2, DB.GetMarkedFiles().Count(Function(f) f IsNot Nothing))
     End Sub
     <Fact>
     Public Sub ASecondSearchCountsOnlyItsOwnGroups()
