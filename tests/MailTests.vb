@@ -115,6 +115,14 @@ Public Class MailTests
         DB.ClearMarks()
         DB.MarkMail(New MarkMailArg With {.FolderID = "", .Sender = "bob*"})
         Assert.Empty(MarkedMails())
+        ' Mark > Mail marker: Browse picked the Inbox, then the Archive typed in its place; Mark.
+        Using m As New MailMarkerForm
+            m.TxtFolder.Text = "\\Personal Folders\Inbox"
+            SetPrivate(m, "mFolderEntryID", ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders))
+            m.TxtFolder.Text = "\\Personal Folders\Archive"
+            CallPrivate(m, "DoMailMark")
+        End Using
+        Assert.Equal(New List(Of String) From {"ann@mail.example 3"}, MarkedMails())
     End Sub
 
     <Fact>
@@ -144,10 +152,14 @@ Public Class MailTests
             grid.ShowResult(MainLib.gSearchDB, True)
             Assert.Equal(2, grid.dgvResult.RowCount)
             DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
-            ' Action > Move..., to a folder typed in the box, OK.
+            ' Action > Move...: Browse picked the Inbox, then another folder typed in its place,
+            ' OK.
             AnswerDialog(DialogResult.OK, Sub() CallPrivate(f, "MoveToolStripMenuItem_Click", Nothing, EventArgs.Empty),
                          Sub(d)
                              Dim action As MailActionForm = CType(d, MailActionForm)
+                             Dim ol As New OLHelper
+                             action.TxtPath.Text = "\\Personal Folders\Inbox"
+                             SetPrivate(action, "MoveEntryID", ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders))
                              action.TxtPath.Text = "\\Personal Folders\Archive"
                              CallPrivate(action, "BtnOK_Click", Nothing, EventArgs.Empty)
                              PumpWhile(Function() action.BGWMailAction.IsBusy)
