@@ -171,6 +171,22 @@ Public Class MailTests
     End Sub
 
     <Fact>
+    Public Sub AMailGoneSinceTheScanStopsTheActionWithItsError()
+        ScanMail()
+        DB.MarkMail(New MarkMailArg With {.Older = True, .FolderID = "", .Sender = ""})
+        File.Delete(Path.Combine(Store, "Personal Folders", "Inbox", "m1.eml"))
+        ' Action > Save space: Deleted Items, OK. The error is shown, and the dialog stays open.
+        Using action As New MailActionForm
+            action.Show()
+            AnswerDialog(DialogResult.OK, Sub()
+                                              CallPrivate(action, "BtnOK_Click", Nothing, EventArgs.Empty)
+                                              PumpWhile(Function() action.BGWMailAction.IsBusy)
+                                          End Sub)
+            Assert.Equal(DialogResult.None, action.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedMailSessionLoadsAfterAFileResultAndSearchesAgain()
         Dim session As String = Path.Combine(NewFolder(), "mail.mdb")
         Using f As MainForm = StartMainWindow()
