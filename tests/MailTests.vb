@@ -161,6 +161,8 @@ Public Class MailTests
                              action.TxtPath.Text = "\\Personal Folders\Inbox"
                              SetPrivate(action, "MoveEntryID", ol.GetFoldersEntryID("\\Personal Folders\Inbox", ol.OLNS.Folders))
                              action.TxtPath.Text = "\\Personal Folders\Archive"
+                             ' OK twice: the second press, while the first one's work runs, starts nothing.
+                             CallPrivate(action, "BtnOK_Click", Nothing, EventArgs.Empty)
                              CallPrivate(action, "BtnOK_Click", Nothing, EventArgs.Empty)
                              PumpWhile(Function() action.BGWMailAction.IsBusy)
                          End Sub)
