@@ -117,6 +117,7 @@ Public Class ScanTests
 
     <Fact>
     Public Sub SimilarContentPassesOverAFileGoneSinceTheScan()
+        ' A file removed between the scan and the comparison: the comparison ends, without it.
         DB.SrchArg.Similarity = 80
         Dim files() As DuplicateComparer.FileProp = {
             New DuplicateComparer.FileProp With {.Path = Path.Combine(Folder, "docs/draft1.txt"), .size = 4000, .SameAs = -1},
