@@ -59,10 +59,8 @@ Public Class FileAction 'Delete Files
             ' "photos\2020".
             Return CType(IIf(Folder2.IndexOf("\\") = 0, Folder2.Substring(2), Folder2.Substring(3)), String)
         Else
-            Dim StringToRemove As String = ""
-
             ' The source (Folder2) is what lies below the shared part, whichever is longer.
-            StringToRemove = Folder2.Replace(CommonFolder, "")
+            Dim StringToRemove As String = Folder2.Replace(CommonFolder, "")
             If StringToRemove.StartsWith("\") Then
                 Return StringToRemove.Substring(1)
             Else
@@ -447,9 +445,9 @@ Public Class FileAction 'Delete Files
                         End If
                     End If
 
-                    ' A file gone since the scan is passed over: it can be neither the reference
-                    ' nor replaced.
-                    If (FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified) And My.Computer.FileSystem.FileExists(FilePath) Then
+                    ' A file gone since the scan (no date from GetFileModDate) is passed over: it
+                    ' can be neither the reference nor replaced.
+                    If (FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified) And CurrentModifyDate <> Nothing Then
                         If FirstFile Then
                             'Reference
                             FirstFilePath = FilePath
