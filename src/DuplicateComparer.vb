@@ -36,33 +36,33 @@ Public Class DuplicateComparer
     End Sub
 
     ''' <summary>
-    ''' Groups mails whose bodies match ignoring case. IDs start at Thershold, and a mail joins only
-    ''' the first group it matches. With Thershold 10 and bodies A, B, A, both A mails get 10, B
+    ''' Groups mails whose bodies match ignoring case. IDs start at FirstGroupID, and a mail joins only
+    ''' the first group it matches. With FirstGroupID 10 and bodies A, B, A, both A mails get 10, B
     ''' stays -1, and the next ID is 11.
     ''' </summary>
-    Public Sub CompareMailContents(ByRef MailItems() As EmailProp, ByVal Thershold As Integer)
+    Public Sub CompareMailContents(ByRef MailItems() As EmailProp, ByVal FirstGroupID As Integer)
         Dim n As Integer
         Dim GroupID As Integer
 
-        GroupID = Thershold
+        GroupID = FirstGroupID
         n = MailItems.Length
 
 
         For i As Integer = 0 To n - 1
-            Dim Item As Integer = 1
+            Dim GroupSize As Integer = 1
             If MailItems(i).SameAs = NotDupe Then
                 For j As Integer = i To n - 1
                     If Not i = j AndAlso MailItems(j).SameAs = NotDupe AndAlso MailItems(i).MailBody.ToLower = MailItems(j).MailBody.ToLower Then
                         MailItems(i).SameAs = GroupID
 
                         MailItems(j).SameAs = GroupID
-                        Item += 1
+                        GroupSize += 1
                     End If
                 Next j
             End If
             ' Advances by the number of extra members, so a batch of n mails never uses IDs at or
-            ' above Thershold + n.
-            GroupID += (Item - 1)
+            ' above FirstGroupID + n.
+            GroupID += (GroupSize - 1)
         Next i
 
     End Sub
@@ -74,12 +74,12 @@ Public Class DuplicateComparer
 
         Dim SearchArg As SearchEngine.SearchArgs
         SearchArg = CType(e.Argument, SearchEngine.SearchArgs)
-        Dim xOL As OLHelper = New OLHelper()
+        Dim OL As OLHelper = New OLHelper()
 
         'our strategy is to group mails with the same body size together, eventually, they will be delivered in batch.
         'For each batch of group, we bring the MailBody into the RAM
 
-        Dim xMy As MAPIPROPLib.MAPIPropWrapper = New MAPIPROPLib.MAPIPropWrapperClass
+        Dim Wrapper As MAPIPROPLib.MAPIPropWrapper = New MAPIPROPLib.MAPIPropWrapperClass
         Dim nCount As Integer = mSearchDB.GetSuspectedDupeEmailCriteria()
         Dim nMoveNext As Boolean = True
         Dim GroupID As Integer = 1
@@ -92,7 +92,7 @@ Public Class DuplicateComparer
             If dtMailItems.Rows.Count > 0 Then
                 ' All mails in a group share one body size, so the first mail's length labels the
                 ' group.
-                worker.ReportProgress(CInt(GroupID / nCount * 100), "Comparing groups with mail body size = " & xOL.GetMailBody(CType(dtMailItems.Rows(0)("EntryID"), String)).Length)
+                worker.ReportProgress(CInt(GroupID / nCount * 100), "Comparing groups with mail body size = " & OL.GetMailBody(CType(dtMailItems.Rows(0)("EntryID"), String)).Length)
                 Dim cItems As Integer = dtMailItems.Rows.Count
                 Dim MailItems(cItems - 1) As EmailProp
                 Dim IsTargetCount As Boolean = False
@@ -106,7 +106,7 @@ Public Class DuplicateComparer
                     MailItems(i).IsTarget = IsTarget
 
 
-                    MailItems(i).MailBody = xOL.GetMailBody(recID)
+                    MailItems(i).MailBody = OL.GetMailBody(recID)
                     MailItems(i).SameAs = NotDupe
                 Next
                 ' Comparison runs only when the batch has two or more mails and at least one
@@ -123,7 +123,7 @@ Public Class DuplicateComparer
             End If
             GroupID += 1
         End While
-        xMy.Uninitialize()
+        Wrapper.Uninitialize()
         mSearchDB.UpdateAllDupeMails(worker)
 
     End Sub
@@ -135,14 +135,14 @@ Public Class DuplicateComparer
     Public Sub CompareAllFileContents3(ByVal worker As BackgroundWorker, ByVal PostScan As Boolean, Optional ByVal e As DoWorkEventArgs = Nothing)
         Dim dtSuspects As DataTable
         Dim SearchArg As SearchEngine.SearchArgs
-        Dim XX As Integer = 1
-        Dim isNTFS As Object
+        Dim FirstCriteriaID As Integer = 1
+        Dim isNTFS As Boolean
         Dim seconds As Long
         Dim nPercentComplete As Integer
         Dim ts As TimeSpan
 
         Dim FileSize2 As String
-        Dim FileID As Integer
+        Dim IndexHigh As Integer
 
         Dim nRowsRead As Long = 0
         Dim dtResult As DataTable = mSearchDB.GetSuspectedDupeCriteria()
@@ -166,15 +166,15 @@ Public Class DuplicateComparer
         Dim s As Integer
         Dim IsUni As Boolean
         Dim hardlinkidx As String
-        Dim CnfFileID As Integer
-        Dim shortFi As Integer
-        Dim lf As Integer
+        Dim IndexLow As Integer
+        Dim NumberOfLinks As Integer
+        Dim DriveSN As Integer
         SearchArg = CType(e.Argument, SearchEngine.SearchArgs)
 
         While nMoveNext And Not worker.CancellationPending
 
             'obtain groups of suspected duplicate files ordering by FileSize, FileCreatedDate, FileModifiedDate, ..
-            dtSuspects = mSearchDB.GetAllSuspectedGroupTop1(XX, XX + nYield - 1)
+            dtSuspects = mSearchDB.GetAllSuspectedGroupTop1(FirstCriteriaID, FirstCriteriaID + nYield - 1)
 
             ' requery 
             If Not SearchArg.SameFileContent And Not SearchArg.SameModDate And
@@ -231,14 +231,14 @@ Public Class DuplicateComparer
                     ' file enter the group only once.
                     isNTFS = NTFSFileHelper.IsNTFS(FileFullName)
                     IsUni = False
-                    If CType(isNTFS, Boolean) Then
+                    If isNTFS Then
 
-                        NTFSFileHelper.GetFileUniqueIndex(FileFullName, FileID, CnfFileID, shortFi, lf)
+                        NTFSFileHelper.GetFileUniqueIndex(FileFullName, IndexHigh, IndexLow, NumberOfLinks, DriveSN)
 
-                        ' For example, FileID 12, CnfFileID 3 and lf 1 give the key "12-3-1".
-                        hardlinkidx = FileID.ToString & "-" & CnfFileID.ToString & "-" & lf.ToString
+                        ' For example, IndexHigh 12, IndexLow 3 and DriveSN 1 give the key "12-3-1".
+                        hardlinkidx = IndexHigh.ToString & "-" & IndexLow.ToString & "-" & DriveSN.ToString
                         If Not PostScan Then
-                            mSearchDB.UpdateNTFSFileIndex2(dt_row("FileID"), FileID, CnfFileID, shortFi, lf)
+                            mSearchDB.UpdateNTFSFileIndex2(dt_row("FileID"), IndexHigh, IndexLow, NumberOfLinks, DriveSN)
                         End If
 
                         ' FileNameColl is cleared per criteria group, so hard links are merged
@@ -334,7 +334,7 @@ Public Class DuplicateComparer
 
             End If  'is not no data
 
-            XX += nYield
+            FirstCriteriaID += nYield
             dtSuspects = Nothing
             MemoryHelper.TrimDownMemory()
 
@@ -408,7 +408,7 @@ Public Class DuplicateComparer
         Dim i As Integer
         Dim j As Integer
         Dim cRow As Integer
-        Dim breaked As Boolean
+        Dim Joined As Boolean
         Dim rows() As DataRow
         Dim first As Integer
         Dim second As Integer
@@ -423,12 +423,12 @@ Public Class DuplicateComparer
         With dtResult
             i = 0
             While rows.Length > i
-                breaked = False
+                Joined = False
                 first = CInt(rows(i)("Idx"))
                 For j = i + 1 To rows.Length - 1
                     second = CInt(rows(j)("Idx"))
                     If CompareByteArray(buf(first), buf(second)) = 0 AndAlso Before(first).Equals(Before(second)) AndAlso (FirstPage OrElse Before(first) <> NotDupe) Then
-                        breaked = True
+                        Joined = True
                         If IsDBNull(dtResult.Rows(first)("DupeGroupID")) Then
                             .Rows(first)("DupeGroupID") = d
                             d += 1
@@ -444,7 +444,7 @@ Public Class DuplicateComparer
                     End If
 
                 Next
-                If Not breaked Then
+                If Not Joined Then
                     i += 1
                 Else
                     'we need to check rows.idx
@@ -537,13 +537,13 @@ Public Class DuplicateComparer
     ''' hold leader index plus d.
     ''' </summary>
     Public Sub CompFileCnt(ByRef SrchResult() As FileProp, ByVal d As Long, ByVal isTolerant As Boolean, Optional ByVal SameSizeOnly As Boolean = True)
-        Dim Lopped As Long
+        Dim Round As Long
         Dim iCount As Integer
         Dim jCount As Integer
-        Dim Des()() As Byte
+        Dim Buffers()() As Byte
         Dim PageToRead As Long
         Dim BufferSz As Long
-        Dim DupeGroupID As Long
+        Dim GroupSize As Long
         Dim readers() As BinaryReader
         Dim streams() As FileStream
         Dim isSame As Boolean
@@ -553,7 +553,7 @@ Public Class DuplicateComparer
         Try
             Dim FirstBeg As Integer = 0
             Dim LastBeg As Integer = SrchResult.Length - 1
-            ReDim Des(SrchResult.Length)
+            ReDim Buffers(SrchResult.Length)
             ReDim streams(SrchResult.Length)
             ReDim readers(SrchResult.Length)
             'last buffer for us to compare: 500kB to check. in the case of tolerant, it's 1/10 of the file or 50kB
@@ -575,7 +575,7 @@ Public Class DuplicateComparer
 
 
 
-            ReDim Des(LastBeg)
+            ReDim Buffers(LastBeg)
 
             'Initialize reader and array of file(s) to read
 
@@ -589,18 +589,18 @@ Public Class DuplicateComparer
             'Loop can be aborted if end of file 
             Dim nGrp As Integer
 
-            Lopped = 0
+            Round = 0
             ' The first file's size sets the number of reads. With HopToRead 0 and a
             ' 5,000,000-byte file at a 2,097,152-byte buffer, rounds 0, 1 and 2 run (starts 1,
             ' 2,097,153 and 4,194,305), and round 3 stops at 6,291,457.
-            While Lopped * BufferSz + 1 + HopToRead <= SrchResult(FirstBeg).size
+            While Round * BufferSz + 1 + HopToRead <= SrchResult(FirstBeg).size
                 'check if current group of files is reduced to 1 or 0 file:
                 PageToRead = 0
-                For blockP2 As Integer = FirstBeg To LastBeg
+                For FileIndex As Integer = FirstBeg To LastBeg
                     'below codes optimized the reading speed by not reading the item
                     'which have been compared thoroughly
-                    If Lopped = 0 Or Lopped > 0 And Not SrchResult(blockP2).SameAs = -1 Then
-                        Des(blockP2) = readers(blockP2).ReadBytes(CInt(BufferSz))
+                    If Round = 0 Or Round > 0 And Not SrchResult(FileIndex).SameAs = -1 Then
+                        Buffers(FileIndex) = readers(FileIndex).ReadBytes(CInt(BufferSz))
                         PageToRead += 1
                     End If
                 Next
@@ -613,22 +613,22 @@ Public Class DuplicateComparer
                 'after reading, filter out all different files
                 For iCount = FirstBeg To LastBeg - 1
                     If Not SrchResult(iCount).SameAs = -3 _
-                    And (Lopped = 0 And SrchResult(iCount).SameAs = -1 _
-                    Or Lopped > 0 And Not SrchResult(iCount).SameAs = -1) Then
+                    And (Round = 0 And SrchResult(iCount).SameAs = -1 _
+                    Or Round > 0 And Not SrchResult(iCount).SameAs = -1) Then
                         For jCount = iCount + 1 To LastBeg
                             ' The last test reads (sizes equal) = SameSizeOnly. With SameSizeOnly
                             ' True only same-size pairs are compared; with False only pairs of
                             ' different size are.
                             If Not SrchResult(iCount).SameAs = -3 _
-                            And (Lopped = 0 And SrchResult(jCount).SameAs = -1 _
-                            Or Lopped > 0 And (SrchResult(jCount).SameAs = -2 _
+                            And (Round = 0 And SrchResult(jCount).SameAs = -1 _
+                            Or Round > 0 And (SrchResult(jCount).SameAs = -2 _
                              Or SrchResult(jCount).SameAs = iCount)) _
                             AndAlso SrchResult(jCount).size = SrchResult(iCount).size = SameSizeOnly Then
                                 'but they are the same when we do not care about file sizes: this condition will only be active in tolerant searchings
                                 'please watch out here
                                 If isTolerant Then
                                 Else
-                                    isSame = CompareByteArray(Des(iCount), Des(jCount)) = 0
+                                    isSame = CompareByteArray(Buffers(iCount), Buffers(jCount)) = 0
                                 End If
                                 If isSame Then
                                     SrchResult(jCount).SameAs = iCount
@@ -644,14 +644,14 @@ Public Class DuplicateComparer
                                         ' leader in this same round if its buffer matches; any
                                         ' left over become -1 below.
                                         SrchResult(jCount).SameAs = -2
-                                        DupeGroupID = 0
+                                        GroupSize = 0
                                         'this can be optimized if we have DupeGroupID property of each filename, whence we find the differences in
                                         For nGrp = FirstBeg To LastBeg
                                             If SrchResult(nGrp).SameAs = iCount Then
-                                                DupeGroupID += 1
+                                                GroupSize += 1
                                             End If
                                         Next
-                                        If DupeGroupID <= 1 Then
+                                        If GroupSize <= 1 Then
                                             SrchResult(iCount).SameAs = -1
                                         End If
 
@@ -668,7 +668,7 @@ Public Class DuplicateComparer
                     End If
                 Next
 
-                Lopped += 1
+                Round += 1
             End While '  is how many loop of the file we compare
 
             For iCount = FirstBeg To LastBeg
@@ -680,7 +680,7 @@ Public Class DuplicateComparer
                     SrchResult(iCount).SameAs += d
                 End If
             Next
-            Des = Nothing
+            Buffers = Nothing
             readers = Nothing
             streams = Nothing
 
@@ -746,8 +746,8 @@ Public Class DuplicateComparer
         nTotal += 1
 
     End Sub
-    Sub New(ByRef xSrchDB As SearchDB)
-        mSearchDB = xSrchDB
+    Sub New(ByRef SrchDB As SearchDB)
+        mSearchDB = SrchDB
     End Sub
     Public Property SearchDB() As SearchDB
         Get

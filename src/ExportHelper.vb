@@ -22,9 +22,9 @@ Public Class ExportHelper
             End If
             Select Case ExportType
                 Case EnumExportType.CSV
-                    MainLib.gSearchDB.ExportResult(Path, 0)
+                    MainLib.gSearchDB.ExportResult(Path, ExportType)
                 Case EnumExportType.XLS
-                    MainLib.gSearchDB.ExportResult(Path, 1)
+                    MainLib.gSearchDB.ExportResult(Path, ExportType)
                 Case EnumExportType.XML
                     Dim dt As DataTable = MainLib.gSearchDB.ExportDataTable()
                     dt.WriteXml(Path)

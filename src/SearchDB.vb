@@ -1025,8 +1025,8 @@ Public Class SearchDB
 
             Cmd = Nothing
 
-        Catch megaEx As Exception
-            MsgBox(megaEx.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
 
@@ -1051,8 +1051,8 @@ Public Class SearchDB
 
             Cmd = Nothing
 
-        Catch megaEx As Exception
-            MsgBox(megaEx.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
 
@@ -1078,8 +1078,8 @@ Public Class SearchDB
 
             Cmd = Nothing
 
-        Catch megaEx As Exception
-            MsgBox(megaEx.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
 
@@ -1103,8 +1103,8 @@ Public Class SearchDB
 
             Cmd = Nothing
 
-        Catch megaEx As Exception
-            MsgBox(megaEx.Message)
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
 
@@ -1441,7 +1441,6 @@ Public Class SearchDB
         Conn1 = ConnectObj()
         Adapter = New OleDbDataAdapter(SQL, Conn1)
         DT = New DataTable()
-        Dim s As DateTime = Now
         Adapter.Fill(DT)
         Conn1.Close()
 
@@ -1955,7 +1954,6 @@ Public Class SearchDB
         Dim DS As DataSet
         Dim SQL As String
 
-        Dim s As DateTime = Now
 
         ' UNION without ALL removes repeats, so the many "(All)" rows produced from Files
         ' collapse into one, which sorts first because of its 0. When Files is empty, no
@@ -2937,8 +2935,8 @@ Public Class SearchDB
 
                 Cmd = Nothing
 
-            Catch megaEx As Exception
-                MsgBox(megaEx.Message)
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             Conn.Close()
 
@@ -2969,8 +2967,8 @@ Public Class SearchDB
             Cmd.CommandText = "Delete * from Dupegroups where DupegroupId in (Select DupeGroupId from Dupegroups group by DupeGroupid having count(*)=1)"
             Cmd.ExecuteNonQuery()
             Conn.Close()
-        Catch megaEx As Exception
-            MsgBox(megaEx.ToString & vbCrLf & megaEx.StackTrace)
+        Catch ex As Exception
+            MsgBox(ex.ToString & vbCrLf & ex.StackTrace)
         End Try
 
     End Sub
@@ -2984,8 +2982,8 @@ Public Class SearchDB
             ExecuteQuery("Delete from dupemails where DupemailId in (Select DupemailId from dupemails group by Dupemailid having count(Dupemailid)=1)")
             ' Every marked mail item is deleted, not only the ones passed in.
             ExecuteQuery("delete from Mailitems where marked=true")
-        Catch megaEx As Exception
-            MsgBox(megaEx.ToString & vbCrLf & megaEx.StackTrace)
+        Catch ex As Exception
+            MsgBox(ex.ToString & vbCrLf & ex.StackTrace)
         End Try
 
 
@@ -3023,8 +3021,8 @@ Public Class SearchDB
 
                     Cmd = Nothing
 
-                Catch megaEx As Exception
-                    MsgBox(megaEx.Message)
+                Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 Conn.Close()
 
@@ -3058,8 +3056,8 @@ Public Class SearchDB
             Cmd.CommandText = "Delete * from Dupegroups where DupegroupId in (Select DupeGroupId from Dupegroups group by DupeGroupid having count(*)=1)"
             Cmd.ExecuteNonQuery()
             Conn.Close()
-        Catch megaEx As Exception
-            MsgBox(megaEx.ToString & vbCrLf & megaEx.StackTrace)
+        Catch ex As Exception
+            MsgBox(ex.ToString & vbCrLf & ex.StackTrace)
         End Try
 
         If FileIds.Length <> 0 Then
@@ -3089,8 +3087,8 @@ Public Class SearchDB
 
                     Cmd = Nothing
 
-                Catch megaEx As Exception
-                    MsgBox(megaEx.Message)
+                Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 Conn.Close()
 
@@ -3722,27 +3720,27 @@ Public Class SearchDB
 
     End Function
 
-    Public Sub ExportResult(ByVal path As String, ByVal choose As Integer)
+    Public Sub ExportResult(ByVal path As String, ByVal ExportType As ExportHelper.EnumExportType)
         Dim SQLExport As String
         Dim Cmd As OleDbCommand
         Dim Conn As OleDbConnection
 
         If SrchArg.mEmailArg.Valid Then
-            Select Case choose
-                Case 0
+            Select Case ExportType
+                Case ExportHelper.EnumExportType.CSV
                     ' The Text driver takes the folder as DATABASE and the file name as the
                     ' table, so "D:\x\r.csv" gives DATABASE=D:\x and table [r.csv]. A choose
                     ' value of 1 writes a SheetResult sheet into the workbook at path; any
                     ' other value leaves the statement empty.
                     SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "].[" & path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
-                Case 1
+                Case ExportHelper.EnumExportType.XLS
                     SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Excel 8.0;DATABASE=" & path & "].[SheetResult] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
             End Select
         Else
-            Select Case choose
-                Case 0
+            Select Case ExportType
+                Case ExportHelper.EnumExportType.CSV
                     SQLExport = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, g.DupeGroupID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "].[" & path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "] from (Files f inner join Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID Order by g.DupeGroupID"
-                Case 1
+                Case ExportHelper.EnumExportType.XLS
                     SQLExport = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, g.DupeGroupID into [Excel 8.0;DATABASE=" & path & "].[SheetResult] from (Files f inner join Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID Order by g.DupeGroupID"
             End Select
         End If

@@ -108,7 +108,6 @@ Public Class SearchEngine
         mWorker = worker
         mWorkEvtArg = e
 
-        Dim start As Date = Now
         InitSearchDB()
         Dim TmpPath As String
         Dim tmpSearchPath As SearchPath
@@ -312,11 +311,11 @@ Public Class SearchEngine
                 ' Each parent row is added before its children, so folders appear in the table
                 ' in depth-first order.
                 mSearchDB.AddFolder(enumSourceType.FileSystem, sDir, mFileType, IsTarget)
-                For Each simDir As String In IO.Directory.GetDirectories(sDir)
-                    DirSearch(simDir, IncludedHidden, IsTarget, False)
+                For Each SubDir As String In IO.Directory.GetDirectories(sDir)
+                    DirSearch(SubDir, IncludedHidden, IsTarget, False)
                     ' Progress for a subfolder is reported only after its whole subtree has
                     ' been scanned.
-                    mWorker.ReportProgress(0, My.Resources.DialogMessage.DC_ScanDir + " " + simDir)
+                    mWorker.ReportProgress(0, My.Resources.DialogMessage.DC_ScanDir + " " + SubDir)
                 Next
             End If
         Catch ex As Exception
@@ -386,7 +385,7 @@ Public Class SearchEngine
         Dim FolderFilesDT As DataTable = mSearchDB.FilesDS.Tables("folders")
         total = FolderFilesDT.Rows.Count
 
-        Dim Filepath As String
+        Dim FileName As String
         For Each filerow As DataRow In FolderFilesDT.Rows
             count += 1
 
@@ -415,18 +414,18 @@ Public Class SearchEngine
                                 Return
                             End If
 
-                            Filepath = Path.GetFileName(sFile)
+                            FileName = Path.GetFileName(sFile)
                             Dim TmpExcludeFile As Boolean = False
                             For Each TmpExcl In TmpExclFileTypes
                                 ' A file matching any exclusion pattern is excluded. The patterns
                                 ' are lower case, as DlgExclusion stores them.
-                                If Filepath.ToLower Like TmpExcl Then TmpExcludeFile = True
+                                If FileName.ToLower Like TmpExcl Then TmpExcludeFile = True
                             Next
                             'get file info and add the file to the table, and only files under the master folders is added
-                            Dim FileInfoVariable As New System.IO.FileInfo(sFile)
+                            Dim FileEntry As New System.IO.FileInfo(sFile)
                             ' True converts to -1, with all bits set. The And therefore keeps
                             ' the Hidden bit only when hidden files are not wanted.
-                            If (Not SrchArgs.IncludedHidden And (FileInfoVariable.Attributes And IO.FileAttributes.Hidden)) <> 0 Then TmpExcludeFile = True
+                            If (Not SrchArgs.IncludedHidden And (FileEntry.Attributes And IO.FileAttributes.Hidden)) <> 0 Then TmpExcludeFile = True
                             ' This is always True here.
                             Dim IsFirstRun As Boolean = True
 
@@ -445,11 +444,11 @@ Public Class SearchEngine
                                         ' The date check uses LastWriteTime with inclusive
                                         ' bounds. A bound left at Nothing (Date.MinValue)
                                         ' means no limit on that side.
-                                        Dim TmpFileSizeID As Integer = mSearchDB.AddFile(enumSourceType.FileSystem, FileInfo.Name, filerow.Item("FolderID"), _
+                                        Dim FileID As Integer = mSearchDB.AddFile(enumSourceType.FileSystem, FileInfo.Name, filerow.Item("FolderID"), _
                                                                                          FileInfo.Length, FileInfo.LastWriteTime, filerow.Item("IsTarget"), IsFirstRun, FileInfo.DirectoryName)
                                         ' MP3 tags are linked to the file row through the id
                                         ' returned by AddFile.
-                                        If SrchArgs.mMP3Arg.Valid Then mSearchDB.AddMP3(sFile, TmpFileSizeID)
+                                        If SrchArgs.mMP3Arg.Valid Then mSearchDB.AddMP3(sFile, FileID)
                                     End If
                                 End If
                                 FileInfo = Nothing
@@ -526,7 +525,6 @@ Public Class SearchSession
             ''do not do the first master search unless it's not a postscan or the target path for similar files search is changed
             Dim TheSearchEngine As New SearchEngine(MainLib.gSearchDB, mySrchArgs.ExclFolders)
             MainLib.gSearchDB.ClearDBAll()
-            Dim start As Date = Now
             TheSearchEngine.Search(mySrchArgs, worker, e)
             TheSearchEngine = Nothing
             MemoryHelper.TrimDownMemory()

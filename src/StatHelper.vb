@@ -74,7 +74,7 @@ Public Class StatHelper
         dt.WriteXml(AccumXMLPath)
         dt.Dispose()
 
-        checkMonth()
+        CheckMonth()
 
         Dim mdt As New Stat.DtMonthlyStatDataTable
         mdt.ReadXml(MonthlyXMLPath)
@@ -95,23 +95,23 @@ Public Class StatHelper
 
     ''' <summary>
     ''' Returns False when the file is missing or unreadable, or has no first row. The monthly file
-    ''' also fails if column 6 cannot be read as an Integer.
+    ''' also fails if its Month column cannot be read as an Integer.
     ''' </summary>
     Public Shared Function XMLValid(ByVal Monthly As Boolean) As Boolean
         Dim checkFilePath As String = _
         CType(IIf(Monthly = True, MonthlyXMLPath, AccumXMLPath), String)
         If My.Computer.FileSystem.FileExists(checkFilePath) = False Then Return False
 
-        Dim dt As DataRow, mdt As Integer
+        Dim FirstRow As DataRow, MonthNumber As Integer
         Try
             If Monthly = False Then
                 Dim st As New Stat.DtstatDataTable
                 st.ReadXml(checkFilePath)
-                dt = st.Rows(0)
+                FirstRow = st.Rows(0)
             Else
                 Dim mst As New Stat.DtMonthlyStatDataTable
                 mst.ReadXml(checkFilePath)
-                mdt = mst.Rows(0)(6)
+                MonthNumber = mst.Rows(0)(ItemType.Month)
             End If
         Catch ex As Exception
             Return False
@@ -150,16 +150,16 @@ Public Class StatHelper
         ValidateXML()
         Dim mdt As New Stat.DtMonthlyStatDataTable
         mdt.ReadXml(MonthlyXMLPath)
-        If mdt.Rows(0)(6) <> Now.Month Then
+        If mdt.Rows(0)(ItemType.Month) <> Now.Month Then
             ' Called before the reset, while the row still holds the closing month's totals.
             submitStat()
-            mdt.Rows(0)(6) = Now.Month
-            ' Columns 0 to 4 are the counts. StatID (5) is left as it was.
-            mdt.Rows(0)(0) = 0
-            mdt.Rows(0)(1) = 0
-            mdt.Rows(0)(2) = 0
-            mdt.Rows(0)(3) = 0
-            mdt.Rows(0)(4) = 0
+            mdt.Rows(0)(ItemType.Month) = Now.Month
+            ' The counts are reset. StatID is left as it was.
+            mdt.Rows(0)(ItemType.NumOfDupe) = 0
+            mdt.Rows(0)(ItemType.SizeOfDupe) = 0
+            mdt.Rows(0)(ItemType.NumOfRemove) = 0
+            mdt.Rows(0)(ItemType.SizeOfRemove) = 0
+            mdt.Rows(0)(ItemType.NumOfMark) = 0
             mdt.WriteXml(MonthlyXMLPath)
         End If
         mdt.Dispose()
