@@ -14,7 +14,7 @@ Public Class MainForm
     Public MySearchArgs As SearchEngine.SearchArgs
 
     Dim SavePath As String
-    Dim st As Date
+    Dim SearchStart As Date
     Private ThumbnailSize As Integer = 168
     Public dlgFP As dlgFilterProgress
     Private Shared HaveScanned As Boolean
@@ -238,10 +238,10 @@ Public Class MainForm
             ' Catch swallows, so both arguments are optional.
             Try
                 SourceList = System.Environment.GetCommandLineArgs()(2)
-                ' /email selects predefined entry 8. /path selects entry 0 and takes the folder
+                ' /email selects the e-mail preset. /path selects entry 0 and takes the folder
                 ' from the third argument, with its quotes stripped.
                 If SourceList = "/email" Then
-                    mMainSearchPanel.LstPredefined.SelectedIndex = 8
+                    mMainSearchPanel.LstPredefined.SelectedIndex = DlgDefine.DefineType.Email
                 End If
                 If SourceList = "/path" Then
                     mMainSearchPanel.LstPredefined.SelectedIndex = 0
@@ -362,53 +362,53 @@ Public Class MainForm
 
         AppLogHelper.LogSearchStart()
 
-        st = Now
+        SearchStart = Now
 
-        Dim pl As Integer = mMainSearchPanel.lstPath.Items.Count + _
+        Dim PathCount As Integer = mMainSearchPanel.lstPath.Items.Count + _
                             mMainSearchPanel.lstTarget.Items.Count
 
         Dim i As Integer
         Dim PathIndex As Integer
-        ' With both lists empty, pl is 0 and sl(-1) gives a zero-length array. The Length check
+        ' With both lists empty, PathCount is 0 and PathList(-1) gives a zero-length array. The Length check
         ' below handles that case by restoring the search buttons and leaving.
-        Dim sl(pl - 1) As SearchEngine.SearchPath
+        Dim PathList(PathCount - 1) As SearchEngine.SearchPath
 
         For PathIndex = 0 To mMainSearchPanel.lstPath.Items.Count - 1
-            sl(PathIndex).Path = mMainSearchPanel.lstPath.Items(PathIndex).Text
-            sl(PathIndex).SourceType = mMainSearchPanel.lstPath.Items(PathIndex).ImageIndex
-            If sl(PathIndex).SourceType = SearchEngine.enumSourceType.Emails Then
-                sl(PathIndex).EntryId = CType(mMainSearchPanel.lstPath.Items(PathIndex).Tag, String)
+            PathList(PathIndex).Path = mMainSearchPanel.lstPath.Items(PathIndex).Text
+            PathList(PathIndex).SourceType = mMainSearchPanel.lstPath.Items(PathIndex).ImageIndex
+            If PathList(PathIndex).SourceType = SearchEngine.enumSourceType.Emails Then
+                PathList(PathIndex).EntryId = CType(mMainSearchPanel.lstPath.Items(PathIndex).Tag, String)
             Else
                 ' Non-mail sources carry the entry ID "0". Mail sources take the entry ID kept in
                 ' the list item's Tag.
-                sl(PathIndex).EntryId = CType(0, String)
+                PathList(PathIndex).EntryId = "0"
             End If
             ' Column 1 holds the localized Yes/No text, so the comparison is against the resource
             ' string rather than a literal.
-            sl(PathIndex).Subfolder = (mMainSearchPanel.lstPath.Items(PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
+            PathList(PathIndex).Subfolder = (mMainSearchPanel.lstPath.Items(PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
             ' Path entries count as masters only when the target list is empty. Every target entry
             ' is always a master.
-            sl(PathIndex).SearchMaster = IIf(mMainSearchPanel.lstTarget.Items.Count = 0, True, False)
+            PathList(PathIndex).SearchMaster = (mMainSearchPanel.lstTarget.Items.Count = 0)
         Next
         ' After the first loop, PathIndex equals the lstPath count (0 when that list is empty), so
-        ' target entries fill the remaining slots. Example: 2 paths and 3 targets give pl = 5. The
-        ' paths go into sl(0..1), and the targets go into sl(2..4), read from lstTarget item i -
+        ' target entries fill the remaining slots. Example: 2 paths and 3 targets give PathCount = 5. The
+        ' paths go into PathList(0..1), and the targets go into PathList(2..4), read from lstTarget item i -
         ' 2.
-        For i = PathIndex To pl - 1
-            sl(i).Path = mMainSearchPanel.lstTarget.Items(i - PathIndex).Text
-            sl(i).SourceType = mMainSearchPanel.lstTarget.Items(i - PathIndex).ImageIndex
-            If sl(i).SourceType = SearchEngine.enumSourceType.Emails Then
-                sl(i).EntryId = CType(mMainSearchPanel.lstTarget.Items(i - PathIndex).Tag, String)
+        For i = PathIndex To PathCount - 1
+            PathList(i).Path = mMainSearchPanel.lstTarget.Items(i - PathIndex).Text
+            PathList(i).SourceType = mMainSearchPanel.lstTarget.Items(i - PathIndex).ImageIndex
+            If PathList(i).SourceType = SearchEngine.enumSourceType.Emails Then
+                PathList(i).EntryId = CType(mMainSearchPanel.lstTarget.Items(i - PathIndex).Tag, String)
 
             Else
-                sl(i).EntryId = CType(0, String)
-                sl(i).Subfolder = (mMainSearchPanel.lstTarget.Items(i - PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
+                PathList(i).EntryId = "0"
+                PathList(i).Subfolder = (mMainSearchPanel.lstTarget.Items(i - PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
             End If
-            sl(i).Subfolder = (mMainSearchPanel.lstTarget.Items(i - PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
-            sl(i).SearchMaster = True
+            PathList(i).Subfolder = (mMainSearchPanel.lstTarget.Items(i - PathIndex).SubItems(1).Text = My.Resources.DialogMessage.Common_Yes)
+            PathList(i).SearchMaster = True
         Next
 
-        If sl.Length = 0 Then
+        If PathList.Length = 0 Then
             mMainSearchPanel.BtnSearch.Visible = True
             mMainSearchPanel.BtnCancel.Visible = False
             mMainSearchPanel.BtnSearch.Enabled = True
@@ -416,7 +416,7 @@ Public Class MainForm
         End If
 
         ' Fetch the defined searching options
-        MySearchArgs.PathList = sl
+        MySearchArgs.PathList = PathList
         MySearchArgs.PostScan = False
 
         With mMainSearchPanel.mdlgDefine
@@ -458,8 +458,8 @@ Public Class MainForm
         'Populate the result grid with the newly search result
         Me.StatusProgress.Visible = True
 
-        Dim PF86, Windir As String
-        PF86 = My.Computer.FileSystem.SpecialDirectories.ProgramFiles.ToLower
+        Dim ProgramFiles, Windir As String
+        ProgramFiles = My.Computer.FileSystem.SpecialDirectories.ProgramFiles.ToLower
         ' SystemRoot is preferred, and windir is read only when SystemRoot is missing. Both
         ' results are lowercased like the Program Files path.
         If Environment.GetEnvironmentVariable("SystemRoot") Is Nothing Then
@@ -475,7 +475,7 @@ Public Class MainForm
                         ' When system files are protected, Program Files and the Windows folder
                         ' are appended as "\*.*" patterns. The whole list then becomes
                         ' ExclFolders.
-                        If Not .Contains(PF86 & "\*.*") Then .Add(PF86 & "\*.*")
+                        If Not .Contains(ProgramFiles & "\*.*") Then .Add(ProgramFiles & "\*.*")
                         If Not .Contains(Windir & "\*.*") Then .Add(Windir & "\*.*")
                     End With
                 End If
@@ -486,7 +486,7 @@ Public Class MainForm
         Else
             ' Without the exclusion dialog, both system folders are excluded by default.
             ReDim MySearchArgs.ExclFolders(1)
-            MySearchArgs.ExclFolders(0) = PF86 & "\*.*"
+            MySearchArgs.ExclFolders(0) = ProgramFiles & "\*.*"
             MySearchArgs.ExclFolders(1) = Windir & "\*.*"
         End If
 
@@ -546,8 +546,8 @@ Public Class MainForm
         '----------
         ' Perform a time consuming operation and report progress.
 
-        Dim mSearchSession As New SearchSession()
-        mSearchSession.DoSearch(worker, e)
+        Dim Session As New SearchSession()
+        Session.DoSearch(worker, e)
 
         '----------
     End Sub
@@ -565,7 +565,7 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Runs on the UI thread once DoWork ends. The st value set in OnSearch gives the elapsed time.
+    ''' Runs on the UI thread once DoWork ends. The SearchStart value set in OnSearch gives the elapsed time.
     ''' </summary>
     Private Sub MainBgWork_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles MainBgWork.RunWorkerCompleted
         ' An exception that ended the scan reaches only this handler; logged, it is counted in
@@ -576,7 +576,7 @@ Public Class MainForm
         'Trim down memory
         MemoryHelper.TrimDownMemory()
 
-        StatusMsg.Text = String.Format(My.Resources.DialogMessage.MF_TimeElapse, (Now - st).ToString)
+        StatusMsg.Text = String.Format(My.Resources.DialogMessage.MF_TimeElapse, (Now - SearchStart).ToString)
         mMainSearchPanel.BtnCancel.Visible = False
         mMainSearchPanel.BtnSearch.Visible = True
         mMainSearchPanel.Visible = False
@@ -622,9 +622,9 @@ Public Class MainForm
             StatHelper.StoreDupeStat(TotalNumFile, TotalFileSize)
         End If
 
-        Dim AccumNum As Integer, AccumNumScan As Integer, AccumQuotaMarked As Integer
-        Dim AccumSize As Long, AccumSizeScan As Long
-        StatHelper.GetAccumStat(AccumNum, AccumSize, AccumNumScan, AccumSizeScan, AccumQuotaMarked)
+        Dim AccumNum As Integer, AccumNumRemoved As Integer, AccumNumMarked As Integer
+        Dim AccumSize As Long, AccumSizeRemoved As Long
+        StatHelper.GetAccumStat(AccumNum, AccumSize, AccumNumRemoved, AccumSizeRemoved, AccumNumMarked)
 
         mReportPanel.Label_AccumNum.Text = AccumNum
         mReportPanel.Label_AccumSize.Text = MainLib.FormatFileSize(AccumSize)
@@ -745,19 +745,19 @@ Public Class MainForm
                     ' For groups 4 and 9 the loop builds ", 4, 9", and Substring(2) drops the
                     ' leading separator to give "4, 9". Cancel stops here. Yes rescues those
                     ' groups first. No goes on with every member still marked.
-                    Dim msg As MsgBoxResult = MsgBox(String.Format("Warning! Group(s) {0} are all marked. Do you want to rescus these groups?", str.Substring(2)), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel)
-                    If msg = MsgBoxResult.Cancel Then Exit Sub
-                    If msg = MsgBoxResult.Yes Then
+                    Dim Answer As MsgBoxResult = MsgBox(String.Format("Warning! Group(s) {0} are all marked. Do you want to rescus these groups?", str.Substring(2)), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel)
+                    If Answer = MsgBoxResult.Cancel Then Exit Sub
+                    If Answer = MsgBoxResult.Yes Then
                         MainLib.gSearchDB.RescueAllMarkedGroup()
                         bRefreshRequired = True
                     End If
                 End If
             End With
-            Dim SmartMarkerForm As New MailActionForm(False)
+            Dim ActionForm As New MailActionForm(False)
 
             ' The mail form reports success with OK, while FileActionForm reports it with Yes. A
             ' rescue alone also forces a refresh.
-            If SmartMarkerForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Or bRefreshRequired Then
+            If ActionForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Or bRefreshRequired Then
                 pnlResult.RefreshResult(MainLib.gSearchDB, True, Nothing, True)
             End If
         Else
@@ -768,17 +768,17 @@ Public Class MainForm
                     For i As Integer = 0 To .Rows.Count - 1
                         str &= ", " & .Rows(i)(0)
                     Next
-                    Dim msg As MsgBoxResult = MsgBox(String.Format("Warning! Group(s) {0} are all marked. Do you want to rescus these groups?", str.Substring(2)), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel)
-                    If msg = MsgBoxResult.Cancel Then Exit Sub
-                    If msg = MsgBoxResult.Yes Then
+                    Dim Answer As MsgBoxResult = MsgBox(String.Format("Warning! Group(s) {0} are all marked. Do you want to rescus these groups?", str.Substring(2)), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel)
+                    If Answer = MsgBoxResult.Cancel Then Exit Sub
+                    If Answer = MsgBoxResult.Yes Then
                         MainLib.gSearchDB.RescueAllMarkedGroup()
                         bRefreshRequired = True
                     End If
                 End If
             End With
-            Dim SmartMarkerForm As New FileActionForm(FileActionForm.enumOpType.OpTypeDel, MainLib.gSearchDB)
+            Dim ActionForm As New FileActionForm(FileActionForm.enumOpType.OpTypeDel, MainLib.gSearchDB)
 
-            If SmartMarkerForm.ShowDialog() = System.Windows.Forms.DialogResult.Yes Or bRefreshRequired Then
+            If ActionForm.ShowDialog() = System.Windows.Forms.DialogResult.Yes Or bRefreshRequired Then
                 pnlResult.RefreshResult(MainLib.gSearchDB, True, Nothing, True)
             End If
         End If
@@ -850,9 +850,9 @@ Public Class MainForm
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim dlg As New OpenFileDialog
         dlg.ShowDialog()
-        Dim A As String
-        A = dlg.FileName
-        MsgBox(A & ":" & SfcIsFileProtected(0, A))
+        Dim FileName As String
+        FileName = dlg.FileName
+        MsgBox(FileName & ":" & SfcIsFileProtected(0, FileName))
 
     End Sub
 
@@ -924,9 +924,9 @@ Public Class MainForm
 
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         'test register OLWrapper
-        Dim W As Boolean
-        W = OLHelper.IsWrapperRegistered()
-        If W Then
+        Dim WrapperRegistered As Boolean
+        WrapperRegistered = OLHelper.IsWrapperRegistered()
+        If WrapperRegistered Then
         Else
             If MsgBox("No wrapper registered. Install?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 OLHelper.RegisterWrapper()
@@ -1282,10 +1282,10 @@ Public Class MainForm
     End Sub
 
     Private Sub ContentAndIndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentAndIndexToolStripMenuItem.Click
-        Dim L As String
+        Dim HelpTopic As String
         ' The "::/" suffix opens that topic inside the compiled help file.
-        L = Application.StartupPath & "\NoClone.chm::/quickstart.htm"
-        Call HTMLHelp_BaseCall(IntPtr.Zero, L, 0, 0)
+        HelpTopic = Application.StartupPath & "\NoClone.chm::/quickstart.htm"
+        Call HTMLHelp_BaseCall(IntPtr.Zero, HelpTopic, 0, 0)
     End Sub
 
     Private Sub OnlineSupportForumToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnlineSupportForumToolStripMenuItem.Click
@@ -1395,8 +1395,8 @@ Public Class MainForm
     Private Sub DefinereportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinereportToolStripMenuItem.Click
         mMainSearchPanel.BtnSearch.Enabled = False
         ' Search is disabled before the define dialog opens. The first argument is True only when
-        ' predefined entry 2 is selected.
-        OnDefine(mMainSearchPanel.LstPredefined.SelectedIndex = 2, mMainSearchPanel.LstPredefined.SelectedIndex)
+        ' the MP3 preset is selected.
+        OnDefine(mMainSearchPanel.LstPredefined.SelectedIndex = DlgDefine.DefineType.DuplicateMP3, mMainSearchPanel.LstPredefined.SelectedIndex)
     End Sub
 
     Private Sub ReviewToolStripMenuItem_DropDownOpening(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReviewToolStripMenuItem.DropDownOpening

@@ -87,7 +87,7 @@ Public Class ResultPanel
         Catch ex1 As NullReferenceException
         End Try
 
-        Dim HasMP3Attrib As Boolean = mSrchDB.GetNumberOfMultiSI > 0
+        Dim HasHardLinks As Boolean = mSrchDB.GetNumberOfMultiSI > 0
 
         For Each DC As DataColumn In mSrchDB.Columns
             Dim DCol As DataGridViewColumn
@@ -151,14 +151,14 @@ Public Class ResultPanel
                 ' DupeGroupID appears only under the same criteria that ProgressChanged uses to
                 ' choose the duplicate statistics.
                 If (DC.ColumnName <> "NTFSNumOfLinks" And DC.ColumnName <> "DupeGroupID") Or _
-                   (DC.ColumnName = "NTFSNumOfLinks" And HasMP3Attrib) Or _
+                   (DC.ColumnName = "NTFSNumOfLinks" And HasHardLinks) Or _
                    (DC.ColumnName = "DupeGroupID" And (.SrchArg.UniqueFiles = False And _
                                       (.SrchArg.SameFileContent Or _
                                       .SrchArg.SameModDate Or _
                                       .SrchArg.SameFileExt Or _
                                       .SrchArg.SameFileName Or _
                                       .SrchArg.SameFileSize Or _
-                                      .SrchArg.mMP3Arg.Valid = True))) Then 'Do not display NTFS Column if there is no MP3 search
+                                      .SrchArg.mMP3Arg.Valid = True))) Then 'Do not display NTFS Column if there is no hard link
                     dgvResult.Columns.Add(DCol)
                 End If
             End With
@@ -193,7 +193,7 @@ Public Class ResultPanel
     End Sub
 
     Private Sub dgvResult_CellValuePushed(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValueEventArgs) Handles dgvResult.CellValuePushed
-        Dim mColumns As DataGridViewCellCollection = dgvResult.Rows(e.RowIndex).Cells 'Return entire row, so can be referred to column name
+        Dim RowCells As DataGridViewCellCollection = dgvResult.Rows(e.RowIndex).Cells 'Return entire row, so can be referred to column name
         ' A negative column index means there is no real cell, so nothing is updated.
         If e.ColumnIndex < 0 Then Exit Sub
         Dim ColumnName As String = dgvResult.Columns(e.ColumnIndex).Name
@@ -202,9 +202,9 @@ Public Class ResultPanel
             memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, Marked)
             ' File results are updated by FileID and FileName, and mail results by EntryID.
             If mSrchDB.SrchArg.mEmailArg.Valid = False Then
-                mSrchDB.UpdateFile(mColumns("FileID").Value, mColumns("FileName").Value, Marked)
+                mSrchDB.UpdateFile(RowCells("FileID").Value, RowCells("FileName").Value, Marked)
             Else
-                Dim EntryID As String = mColumns("EntryID").Value
+                Dim EntryID As String = RowCells("EntryID").Value
                 mSrchDB.UpdateMailItem(EntryID, Marked)
             End If
 

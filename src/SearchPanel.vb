@@ -34,7 +34,7 @@ Public Class SearchPanel
         Dim strPathHolder As String
         ' Index 8 is the mail entry of LstPredefined: browsing opens the Outlook folder picker
         ' instead of the folder dialog.
-        If LstPredefined.SelectedIndex = 8 Then
+        If LstPredefined.SelectedIndex = DlgDefine.DefineType.Email Then
             Dim Fldr As Outlook.MAPIFolder
             Dim App As New Outlook.ApplicationClass
             Dim NS As Outlook.NameSpace
@@ -78,10 +78,10 @@ Public Class SearchPanel
     ''' matches.
     ''' </summary>
     Public Function GetUNCForDriveLetter(ByVal driveLetter As String) As String
-        Dim Information As String = ""
+        Dim UNCPath As String = ""
         Dim ManagementClass As New ManagementPath
         Dim oClass As System.Management.ManagementClass = Nothing
-        Dim results As System.Management.ManagementObject
+        Dim Connection As System.Management.ManagementObject
         Dim queryResults As System.Management.ManagementObjectCollection
         ManagementClass.Server = "."
         ManagementClass.NamespacePath = "root\CIMV2"
@@ -99,13 +99,13 @@ Public Class SearchPanel
                                                         wmiPath, _
                                                         wmiOptions)
         queryResults = oClass.GetInstances
-        For Each results In queryResults
+        For Each Connection In queryResults
             If Not (driveLetter.EndsWith(":")) Then
                 driveLetter += ":"
             End If
             Try
-                If (results("LocalName").ToString.ToUpper() = driveLetter.ToUpper()) Then
-                    Information = results("RemotePath")
+                If (Connection("LocalName").ToString.ToUpper() = driveLetter.ToUpper()) Then
+                    UNCPath = Connection("RemotePath")
                 End If
             Catch exc As Exception
                 Console.WriteLine(exc.Message)
@@ -115,7 +115,7 @@ Public Class SearchPanel
                 End If
             End Try
         Next
-        Return Information
+        Return UNCPath
     End Function
 
     ''' <summary>
@@ -126,15 +126,15 @@ Public Class SearchPanel
     Private Sub AddPath(ByVal IsTarget As Boolean, Optional ByVal sPath As String = "")
         Try
 
-            Dim MP3ItemPath As Boolean
+            Dim IsFilePath As Boolean
             Dim i As Short
             Dim lstItm As ListViewItem
             Dim polishedPath As String
             Dim NetPathCount As Integer
             Dim strNewPath As String
 
-            ' True for every source except the mail entry (index 8).
-            MP3ItemPath = (lstPredefined.SelectedIndex <> 8)
+            ' True for every source except the e-mail preset.
+            IsFilePath = (lstPredefined.SelectedIndex <> DlgDefine.DefineType.Email)
 
             If sPath = "" Then
                 sPath = txtPath.Text
@@ -146,7 +146,7 @@ Public Class SearchPanel
                 polishedPath = sPath & "\"
             End If
 
-            If MP3ItemPath Then
+            If IsFilePath Then
                 If Not My.Computer.FileSystem.DirectoryExists(sPath) Then
                     MsgBox(My.Resources.DialogMessage.SP_PathNotExist, MsgBoxStyle.Exclamation)
                     Exit Sub
@@ -248,7 +248,7 @@ Public Class SearchPanel
                     End If
                 End If
             Next
-            If Me.lstPredefined.SelectedIndex = 8 Then
+            If Me.lstPredefined.SelectedIndex = DlgDefine.DefineType.Email Then
                 If IsTarget Then
                     lstItm = Me.lstTarget.Items.Add(polishedPath, SearchSourceIcon.ssiEmails)
                 Else
@@ -527,8 +527,8 @@ Public Class SearchPanel
 
     Private Sub LnkDefine_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LnkDefine.Click
         BtnSearch.Enabled = False
-        ' The first argument is True only for index 2, and the index itself is passed as well.
-        RaiseEvent OnDefine((LstPredefined.SelectedIndex = 2), LstPredefined.SelectedIndex)
+        ' The first argument is True only for the MP3 preset, and the index itself is passed as well.
+        RaiseEvent OnDefine((LstPredefined.SelectedIndex = DlgDefine.DefineType.DuplicateMP3), LstPredefined.SelectedIndex)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -646,7 +646,7 @@ Public Class SearchPanel
 
     End Sub
     Private Sub LstPredefined_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstPredefined.SelectedIndexChanged
-        If LstPredefined.SelectedIndex = 8 Then
+        If LstPredefined.SelectedIndex = DlgDefine.DefineType.Email Then
 
 
             ' When Outlook is missing, the index is reset to 0, which runs this handler again for
@@ -734,9 +734,9 @@ Public Class SearchPanel
             Exit Sub
         End If
         If RadOL.Checked Then
-            ' Setting index 8 runs LstPredefined_SelectedIndexChanged, which checks Outlook again,
+            ' Selecting the e-mail preset runs LstPredefined_SelectedIndexChanged, which checks Outlook again,
             ' sets the inbox path and saves a default mail definition.
-            LstPredefined.SelectedIndex = 8
+            LstPredefined.SelectedIndex = DlgDefine.DefineType.Email
             txtPath.Text = "\\Personal Folders\Inbox"
         End If
         lstTarget.Items.Clear()
