@@ -10,15 +10,15 @@ Public Class ExportHelper
     ''' a failed export can put it back.
     ''' </summary>
     Public Shared Sub Export(ByVal Path As String, ByVal ExportType As EnumExportType)
-        Dim AppPath As String = ""
+        Dim FileTime As String = ""
         Dim BackupPath As String = ""
         Try
             If My.Computer.FileSystem.FileExists(Path) Then
                 ' The file-time suffix gives a backup name unique to this export, formed as Path &
                 ' "." & the file time.
-                AppPath = Now.ToFileTime
-                BackupPath = Path & "." & AppPath
-                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "." & AppPath)
+                FileTime = Now.ToFileTime
+                BackupPath = Path & "." & FileTime
+                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "." & FileTime)
             End If
             Select Case ExportType
                 Case EnumExportType.CSV

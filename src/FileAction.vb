@@ -29,10 +29,10 @@ Public Class FileAction 'Delete Files
     ''' string is empty.
     ''' </summary>
     Private Function GetCommonParentFolder(ByVal Folder1 As String, ByVal Folder2 As String) As String
-        Dim mini As Integer = Math.Min(Folder1.Length, Folder2.Length)
+        Dim MinLength As Integer = Math.Min(Folder1.Length, Folder2.Length)
 
         Dim i As Integer
-        For i = 0 To mini - 1
+        For i = 0 To MinLength - 1
             If Folder1(i) <> Folder2(i) Then
                 Exit For
             End If
@@ -57,7 +57,7 @@ Public Class FileAction 'Delete Files
             ' With no shared prefix, only the root is stripped: two characters for a "\\" UNC
             ' path, otherwise three for a drive such as "d:\". So "d:\photos\2020" becomes
             ' "photos\2020".
-            Return CType(IIf(Folder2.IndexOf("\\") = 0, Folder2.Substring(2), Folder2.Substring(3)), String)
+            Return IIf(Folder2.IndexOf("\\") = 0, Folder2.Substring(2), Folder2.Substring(3))
         Else
             ' The source (Folder2) is what lies below the shared part, whichever is longer.
             Dim StringToRemove As String = Folder2.Replace(CommonFolder, "")
@@ -106,7 +106,7 @@ Public Class FileAction 'Delete Files
         Next
     End Sub
 
-    Public Sub MoveFiles(ByVal DestFolder As String, ByVal CreateDirStruct As Boolean, ByVal chkRemoveEmptyDir As Boolean, ByRef Worker As System.ComponentModel.BackgroundWorker, ByVal ReplaceShortCut As Boolean)
+    Public Sub MoveFiles(ByVal DestFolder As String, ByVal CreateDirStruct As Boolean, ByVal RemoveEmptyDirs As Boolean, ByRef Worker As System.ComponentModel.BackgroundWorker, ByVal ReplaceShortCut As Boolean)
         Dim numFile As Long = mSearchDB.GetNumberOfMarkedFile()
         ' The reader returns at most the count given back by RegHelper.CheckFileActionLimit.
         Dim rLimit As Integer = RegHelper.CheckFileActionLimit(CInt(numFile))
@@ -119,25 +119,25 @@ Public Class FileAction 'Delete Files
         While r.Read() And Not Worker.CancellationPending
             Try
                 Dim OldPath As String = My.Computer.FileSystem.CombinePath(r.Item("folderpath"), r.Item("FileName"))
-                Dim rp As String
+                Dim RelativeFolder As String
                 If CreateDirStruct Then
                     ' Both paths are lowercased so the prefix match ignores case. The relative
                     ' part therefore comes out in lower case.
-                    rp = GetRelativeFolder(DestFolder.ToLower, r.Item("folderpath").ToLower)
+                    RelativeFolder = GetRelativeFolder(DestFolder.ToLower, r.Item("folderpath").ToLower)
                 End If
-                Dim NewFolder As String = My.Computer.FileSystem.CombinePath(DestFolder, rp)
+                Dim NewFolder As String = My.Computer.FileSystem.CombinePath(DestFolder, RelativeFolder)
 
                 Dim NewPath As String = My.Computer.FileSystem.CombinePath(NewFolder, r.Item("FileName"))
                 ' Skips files that are already gone and moves onto the same path, compared
                 ' case-insensitively.
                 If System.IO.File.Exists(OldPath) And OldPath.ToLower <> NewPath.ToLower Then
-                    Dim fn As String = r.Item("FileName")
+                    Dim OriginalName As String = r.Item("FileName")
                     Dim i As Integer = 0
                     'Check if the destination file is exists, generate a new name and copy it.
                     While My.Computer.FileSystem.FileExists(NewPath)
                         ' i starts at 0, giving "Copy of a.txt", then "Copy (1) of a.txt", "Copy
                         ' (2) of a.txt" until a free name is found.
-                        NewPath = My.Computer.FileSystem.CombinePath(NewFolder, GetCopyOfFileName(fn, i))
+                        NewPath = My.Computer.FileSystem.CombinePath(NewFolder, GetCopyOfFileName(OriginalName, i))
                         i += 1
                     End While
                     Try
@@ -169,7 +169,7 @@ Public Class FileAction 'Delete Files
 
         End While
         ' Runs after the loop ends, including after a cancellation.
-        If chkRemoveEmptyDir Then
+        If RemoveEmptyDirs Then
             RemoveEmptyDir(Worker)
         End If
         ' When no ids were collected, the bound is -1 and the array is empty.
@@ -202,18 +202,18 @@ Public Class FileAction 'Delete Files
         While r.Read() And Not worker.CancellationPending
             Try
                 Dim OldPath As String = My.Computer.FileSystem.CombinePath(r.Item("folderpath"), r.Item("FileName"))
-                Dim rp As String
+                Dim RelativeFolder As String
                 If CreateDirStruct Then
-                    rp = GetRelativeFolder(DestFolder.ToLower, r.Item("folderpath").ToLower)
+                    RelativeFolder = GetRelativeFolder(DestFolder.ToLower, r.Item("folderpath").ToLower)
                 End If
-                Dim NewFolder As String = My.Computer.FileSystem.CombinePath(DestFolder, rp)
+                Dim NewFolder As String = My.Computer.FileSystem.CombinePath(DestFolder, RelativeFolder)
 
                 Dim NewPath As String = My.Computer.FileSystem.CombinePath(NewFolder, r.Item("FileName"))
                 If System.IO.File.Exists(OldPath) And OldPath.ToLower <> NewPath.ToLower Then
-                    Dim fn As String = r.Item("FileName")
+                    Dim OriginalName As String = r.Item("FileName")
                     Dim i As Integer = 0
                     While My.Computer.FileSystem.FileExists(NewPath)
-                        NewPath = My.Computer.FileSystem.CombinePath(NewFolder, GetCopyOfFileName(fn, i))
+                        NewPath = My.Computer.FileSystem.CombinePath(NewFolder, GetCopyOfFileName(OriginalName, i))
                         i += 1
                     End While
                     My.Computer.FileSystem.CopyFile(OldPath, NewPath)
@@ -231,7 +231,7 @@ Public Class FileAction 'Delete Files
     ''' TotalNumFile and TotalFileSize count only files whose delete call returned without throwing.
     ''' Files changed since the scan need confirmation first.
     ''' </summary>
-    Public Sub DeleteFiles(ByVal Recycle As FileIO.RecycleOption, ByVal chkRemoveEmptyDir As Boolean, ByRef worker As System.ComponentModel.BackgroundWorker, ByVal ReplaceShortcut As Boolean, ByRef TotalNumFile As Integer, ByRef TotalFileSize As Long)
+    Public Sub DeleteFiles(ByVal Recycle As FileIO.RecycleOption, ByVal RemoveEmptyDirs As Boolean, ByRef worker As System.ComponentModel.BackgroundWorker, ByVal ReplaceShortcut As Boolean, ByRef TotalNumFile As Integer, ByRef TotalFileSize As Long)
         TotalNumFile = 0
         TotalFileSize = 0
         Dim numFile As Long = mSearchDB.GetNumberOfMarkedFile()
@@ -244,9 +244,9 @@ Public Class FileAction 'Delete Files
         While r.Read() And Not worker.CancellationPending
             Try
                 Dim FilePath As String = My.Computer.FileSystem.CombinePath(r.Item("folderpath"), r.Item("FileName"))
-                ' bIsModified stays True when the file matches the scan or no longer exists. It is
+                ' bIsUnchanged stays True when the file matches the scan or no longer exists. It is
                 ' set False for a changed file.
-                Dim bIsModified As Boolean = True
+                Dim bIsUnchanged As Boolean = True
                 ' GetFileModDate returns Nothing (DateTime.MinValue) for a missing file, which
                 ' skips the change warning.
                 Dim CurrentModifyDate As DateTime = GetFileModDate(FilePath)
@@ -255,7 +255,7 @@ Public Class FileAction 'Delete Files
                 ' count as equal.
                 If (CurrentModifyDate.ToString <> DbModifyDate.ToString) And CurrentModifyDate <> Nothing Then
                     'Warning Modified File
-                    bIsModified = False
+                    bIsUnchanged = False
                     ' After NoForAll or OKForAll no more prompts are shown, and that answer
                     ' applies to every later changed file.
                     If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
@@ -272,7 +272,7 @@ Public Class FileAction 'Delete Files
 
                 ' Unchanged files are always processed. Changed files are processed only after OK
                 ' or OKForAll.
-                If FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified Then
+                If FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsUnchanged Then
 
                     If System.IO.File.Exists(FilePath) Then
                         Try
@@ -304,7 +304,7 @@ Public Class FileAction 'Delete Files
                 AppLogHelper.LogException(ex, "")
             End Try
         End While
-        If chkRemoveEmptyDir Then
+        If RemoveEmptyDirs Then
             RemoveEmptyDir(worker)
         End If
 
@@ -344,12 +344,12 @@ Public Class FileAction 'Delete Files
                 Try
                     Dim FilePath As String = My.Computer.FileSystem.CombinePath(DgrGetAllFileInGroup.Item("folderpath"), DgrGetAllFileInGroup.Item("FileName"))
                     Dim FileSize As Long = DgrGetAllFileInGroup.Item("filesize")
-                    Dim bIsModified As Boolean = True
+                    Dim bIsUnchanged As Boolean = True
                     Dim CurrentModifyDate As DateTime = GetFileModDate(FilePath)
                     Dim DbModifyDate As DateTime = Convert.ToDateTime(DgrGetAllFileInGroup.Item("ModDate"))
                     If (CurrentModifyDate.ToString <> DbModifyDate.ToString) And CurrentModifyDate <> Nothing Then
                         'Warning Modified File
-                        bIsModified = False
+                        bIsUnchanged = False
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
                             Dim fDlgModified As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, FilePath))
                             FileDialogResult = OnUIThread(Function() fDlgModified.ShowDialog())
@@ -360,7 +360,7 @@ Public Class FileAction 'Delete Files
                         End If
                     End If
 
-                    If FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified Then
+                    If FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsUnchanged Then
                         If FirstFile Then
                             'Reference
                             FirstFilePath = FilePath
@@ -429,12 +429,12 @@ Public Class FileAction 'Delete Files
             While DgrGetAllFileInGroup.Read()
                 Try
                     Dim FilePath As String = My.Computer.FileSystem.CombinePath(DgrGetAllFileInGroup.Item("folderpath"), DgrGetAllFileInGroup.Item("FileName"))
-                    Dim bIsModified As Boolean = True
+                    Dim bIsUnchanged As Boolean = True
                     Dim CurrentModifyDate As DateTime = GetFileModDate(FilePath)
                     Dim DbModifyDate As DateTime = Convert.ToDateTime(DgrGetAllFileInGroup.Item("ModDate"))
                     If (CurrentModifyDate.ToString <> DbModifyDate.ToString) And CurrentModifyDate <> Nothing Then
                         'Warning Modified File
-                        bIsModified = False
+                        bIsUnchanged = False
                         If FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll And FileDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
                             Dim fDlgModified As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, FilePath))
                             FileDialogResult = OnUIThread(Function() fDlgModified.ShowDialog())
@@ -447,7 +447,7 @@ Public Class FileAction 'Delete Files
 
                     ' A file gone since the scan (no date from GetFileModDate) is passed over: it
                     ' can be neither the reference nor replaced.
-                    If (FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsModified) And CurrentModifyDate <> Nothing Then
+                    If (FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or FileDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or bIsUnchanged) And CurrentModifyDate <> Nothing Then
                         If FirstFile Then
                             'Reference
                             FirstFilePath = FilePath

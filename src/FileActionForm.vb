@@ -140,16 +140,15 @@ ErrorHandler:
 
 
 
-            ' The literal 10 here must stay equal to mPrevSize, because the first mPrevSize names are
-            ' already listed above. For example, 25 marked files give "and 15 more", followed by those
-            ' 15 names. 1500 marked files give "and 1490 more", but only 1000 of those names are
-            ' listed.
-            If NumberOfMarkedFiles > 10 Then
+            ' The first mPrevSize names are already listed above. For example, 25 marked files give
+            ' "and 15 more", followed by those 15 names. 1500 marked files give "and 1490 more", but
+            ' only 1000 of those names are listed.
+            If NumberOfMarkedFiles > mPrevSize Then
                 'add right number of not show items 
-                lblMsg.Text &= vbNewLine & String.Format(My.Resources.DialogMessage.FAF_AndMoreFile, NumberOfMarkedFiles - 10) & vbNewLine
+                lblMsg.Text &= vbNewLine & String.Format(My.Resources.DialogMessage.FAF_AndMoreFile, NumberOfMarkedFiles - mPrevSize) & vbNewLine
                 'add max 1000 more items
                 lblMsg.Text &= vbNewLine & String.Join(vbNewLine, mSearchDB.GetMarkedFiles(-1), mPrevSize, _
-                                                       CInt(IIf(NumberOfMarkedFiles - 10 > 1000, 1000, NumberOfMarkedFiles - 10)))
+                                                       CInt(IIf(NumberOfMarkedFiles - mPrevSize > 1000, 1000, NumberOfMarkedFiles - mPrevSize)))
             End If
         End If
 
@@ -427,8 +426,8 @@ Handles BackgroundWorker1.RunWorkerCompleted
         ' A zero count shows only a completion message and no space-saving report. Move and copy
         ' pass no totals to FileAction, so they never add to the count.
         If TotalNumFile = 0 Or e.Error IsNot Nothing Then
-            Dim obj As New DlgError(If(e.Error Is Nothing, "File Action Complete", e.Error.Message))
-            obj.ShowDialog()
+            Dim ErrorDialog As New DlgError(If(e.Error Is Nothing, "File Action Complete", e.Error.Message))
+            ErrorDialog.ShowDialog()
         Else
             Dim sTitle As String
 
@@ -444,8 +443,8 @@ Handles BackgroundWorker1.RunWorkerCompleted
             End Select
             sTitle = My.Resources.DialogMessage.RD_SaveSpaceAction & sTitle
 
-            Dim obj As New DlgDupeReport(sTitle, TotalNumFile, TotalFilesize)
-            obj.ShowDialog()
+            Dim Report As New DlgDupeReport(sTitle, TotalNumFile, TotalFilesize)
+            Report.ShowDialog()
         End If
     End Sub
 #End Region

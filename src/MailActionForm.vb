@@ -164,7 +164,7 @@ Public Class MailActionForm
         gSearchDB.RemoveNonExistMail(lNonExistMailEntryID)
     End Sub
 
-    Public Sub New(Optional ByVal MoveFile As Boolean = False)
+    Public Sub New(Optional ByVal IsMove As Boolean = False)
         ' This call is required by the designer.
         InitializeComponent()
 
@@ -172,7 +172,7 @@ Public Class MailActionForm
         mOLHelper = New OLHelper
 
         ' Preselects the move option in place of the default Deleted Items choice.
-        If MoveFile Then
+        If IsMove Then
             RadMoveToFolder.Checked = True
             RadDeleteToBin.Checked = False
         End If

@@ -8,14 +8,14 @@ Friend Class SmartMarkerForm
         MyBase.New()
         ' The UI culture must be set before InitializeComponent, because ApplyResources and
         ' GetString read the localized captions and list items at that point.
-        Dim g_stCulture As New Globalization.CultureInfo(My.Settings.Language)
-        Threading.Thread.CurrentThread.CurrentUICulture = g_stCulture
+        Dim Culture As New Globalization.CultureInfo(My.Settings.Language)
+        Threading.Thread.CurrentThread.CurrentUICulture = Culture
         InitializeComponent()
         mSearchDB = SrchDB
     End Sub
 
     Private CurFrame As Short
-    Dim dlgM As DlgMarking
+    Dim MarkingDialog As DlgMarking
 
     Private Sub CancelButton_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CancelButton_Renamed.Click
         BGWorkFillFolders.CancelAsync()
@@ -56,9 +56,9 @@ ErrHandler:
             ' A run still busy keeps its wait dialog, and this click starts nothing.
             If BGWorkMark.IsBusy Then Exit Sub
             BGWorkFillFolders.CancelAsync()
-            dlgM = New DlgMarking(My.Resources.DialogMessage.DM_Smarker, My.Resources.DialogMessage.DM_WaitWhileMarking)
-            dlgM.Show()
-            dlgM.Refresh()
+            MarkingDialog = New DlgMarking(My.Resources.DialogMessage.DM_Smarker, My.Resources.DialogMessage.DM_WaitWhileMarking)
+            MarkingDialog.Show()
+            MarkingDialog.Refresh()
             Dim MarkArg As MarkArguments
             MarkArg.LengthSelect = lstFileLength.SelectedIndex
             MarkArg.SizeSelect = lstSize.SelectedIndex
@@ -76,7 +76,7 @@ ErrHandler:
             MsgBox(ex.ToString + vbCrLf + ex.StackTrace, MsgBoxStyle.Exclamation)
         End Try
     End Sub
-    Private Sub frmSmartDel_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub SmartMarkerForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Init()
         ' The history is created on first use because Count here and Contains in BGWorkMark_DoWork
         ' both need a collection.
@@ -146,16 +146,16 @@ ErrHandler:
             Dim p As String
             Dim Ds() As String
             Worker.ReportProgress(0)
-            Dim FileInfo As NodeAdded = Nothing
+            Dim Folder As NodeAdded = Nothing
             While dr.Read
                 p = dr.Item("FolderPath")
                 If p.IndexOf("\\") = 0 Then
                     p = p.Substring(2)
                 End If
                 Ds = p.Split(New Char() {IO.Path.DirectorySeparatorChar})
-                FileInfo.ds = Ds
-                FileInfo.FolderID = dr.Item("FolderID")
-                Worker.ReportProgress(50, FileInfo)
+                Folder.ds = Ds
+                Folder.FolderID = dr.Item("FolderID")
+                Worker.ReportProgress(50, Folder)
             End While
             Worker.ReportProgress(100)
             mSearchDB.Disconnect1()
@@ -305,12 +305,12 @@ ErrHandler:
             LabelBuilding.Visible = False
         End If
         If e.ProgressPercentage = 50 Then
-            Dim FileInfo As NodeAdded = e.UserState
-            Dim FirstNode As TreeNode = TvwFolders.Nodes.Item(FileInfo.ds(0))
+            Dim Folder As NodeAdded = e.UserState
+            Dim FirstNode As TreeNode = TvwFolders.Nodes.Item(Folder.ds(0))
             If FirstNode Is Nothing Then
-                FirstNode = TvwFolders.Nodes.Add(FileInfo.ds(0), FileInfo.ds(0))
+                FirstNode = TvwFolders.Nodes.Add(Folder.ds(0), Folder.ds(0))
             End If
-            AddPathRecursive(FirstNode, FileInfo.ds, FileInfo.FolderID)
+            AddPathRecursive(FirstNode, Folder.ds, Folder.FolderID)
         End If
     End Sub
 
@@ -326,12 +326,12 @@ ErrHandler:
     Private Sub BGWorkMark_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGWorkMark.DoWork
         Dim MarkArg As MarkArguments = e.Argument
         mSearchDB.DeleteAllFoldersToMark()
-        Dim IsOK As Boolean = False
+        Dim MarkFolder As Boolean = False
         ' Only nodes with a Tag are real folders from the search. Intermediate path nodes are
-        ' skipped, and IsOK stays False unless at least one tagged folder was checked.
+        ' skipped, and MarkFolder stays False unless at least one tagged folder was checked.
         For Each crNode As TreeNode In MarkArg.CheckedNodes
             If Not crNode.Tag Is Nothing Then
-                IsOK = True
+                MarkFolder = True
                 mSearchDB.AddFolderToMark(crNode.Tag)
             End If
         Next
@@ -339,7 +339,7 @@ ErrHandler:
 
         ' Folder or pattern marking without the safety option asks first. Answering Yes turns the
         ' safety option on, so one file of each group is left unmarked below.
-        If (IsOK = True Or MarkArg.PatternText <> String.Empty) And MarkArg.NotMarkAll = False Then
+        If (MarkFolder = True Or MarkArg.PatternText <> String.Empty) And MarkArg.NotMarkAll = False Then
             If MsgBox(My.Resources.DialogMessage.SM_MarkAll1 + vbCrLf + _
                           My.Resources.DialogMessage.SM_MarkAll2 + vbCrLf + _
                           My.Resources.DialogMessage.SM_MarkAll3, MsgBoxStyle.YesNo Or MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
@@ -349,20 +349,20 @@ ErrHandler:
 
         'Keep all previous marks
         Dim ErrorCheckingCount As Boolean = False
-        Dim mc As Long
+        Dim MarkedCount As Long
         Try
             ' If counting fails, that is treated like finding existing marks, so the user is still
             ' asked whether to keep them.
-            mc = mSearchDB.GetMarkedFileCount
+            MarkedCount = mSearchDB.GetMarkedFileCount
         Catch ex As Exception
             ErrorCheckingCount = True
         End Try
-        If (mc > 0 Or ErrorCheckingCount = True) Then
+        If (MarkedCount > 0 Or ErrorCheckingCount = True) Then
             If (MsgBox(My.Resources.DialogMessage.SM_KeepExist1 + vbCrLf + My.Resources.DialogMessage.SM_KeepExist2, MsgBoxStyle.YesNo Or MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Exclamation) = MsgBoxResult.No) Then
                 mSearchDB.ClearMarks()
             End If
         End If
-        mSearchDB.Mark(True, MarkArg.DateSelect, MarkArg.LengthSelect, MarkArg.SizeSelect, False, MarkArg.PatternText, IsOK)
+        mSearchDB.Mark(True, MarkArg.DateSelect, MarkArg.LengthSelect, MarkArg.SizeSelect, False, MarkArg.PatternText, MarkFolder)
         With mSearchDB.SrchArg
             ' Group rules apply only to a search that forms duplicate groups. The safety step runs
             ' after the fill step, so it also sees the marks the fill step added.
@@ -391,12 +391,12 @@ ErrHandler:
     Private Sub BGWorkMark_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BGWorkMark.RunWorkerCompleted
         ' A failed run is reported and leaves this dialog open: the caller is not told it marked.
         If e.Error IsNot Nothing Then
-            dlgM.Close()
+            MarkingDialog.Close()
             MsgBox(e.Error.Message, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
-        dlgM.Close()
+        MarkingDialog.Close()
         Me.Close()
     End Sub
 
