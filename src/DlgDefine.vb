@@ -105,7 +105,7 @@ Public Class DlgDefine
             ' text or a value beyond Int64 range, which keeps the dialog open with focus on the
             ' box.
             If txtMinSz.Text <> "" Then
-                Dim dd As Int64 = Convert.ToInt64(txtMinSz.Text)
+                Dim MinSize As Int64 = Convert.ToInt64(txtMinSz.Text)
             End If
 
         Catch ex As Exception
@@ -116,7 +116,7 @@ Public Class DlgDefine
 
         Try
             If txtMaxSz.Text <> "" Then
-                Dim Mm As Int64 = Convert.ToInt64(txtMaxSz.Text)
+                Dim MaxSize As Int64 = Convert.ToInt64(txtMaxSz.Text)
             End If
         Catch ex As Exception
             MsgBox(My.Resources.DialogMessage.DD_InvalidMax)
@@ -126,7 +126,7 @@ Public Class DlgDefine
 
         ' The similarity is read with CInt when the settings and arguments are written below.
         Try
-            Dim Sim As Integer = CInt(TxtSim.Text)
+            Dim Similarity As Integer = CInt(TxtSim.Text)
         Catch ex As Exception
             MsgBox(String.Format(My.Resources.DialogMessage.DMF_FieldInvalid, "Similarity"))
             TxtSim.Focus()
@@ -192,7 +192,7 @@ Public Class DlgDefine
             If RadLastDate.Checked = True Then
                 .DateChoice = cmbDate.SelectedIndex
             Else
-                .DateChoice = -1
+                .DateChoice = SearchEngine.DateChoice.NotSet
                 If DateFrom.Checked = True Then
                     .StartDate = DateFrom.Value
                 Else
@@ -278,14 +278,14 @@ Public Class DlgDefine
 
                     RadUnique.Checked = .SrchArg.UniqueFiles
 
-                    ' Both -1 and 2147483647 show as an empty box, and OK then writes -1, so an
+                    ' Both -1 and Integer.MaxValue show as an empty box, and OK then writes -1, so an
                     ' Int32.MaxValue maximum comes back as -1.
-                    txtMaxSz.Text = IIf(Not (.SrchArg.MaxSize = -1) And Not (.SrchArg.MaxSize = 2147483647), .SrchArg.MaxSize, "")
+                    txtMaxSz.Text = IIf(Not (.SrchArg.MaxSize = -1) And Not (.SrchArg.MaxSize = Integer.MaxValue), .SrchArg.MaxSize, "")
                     txtMinSz.Text = IIf(Not (.SrchArg.MinSize = -1), .SrchArg.MinSize, "")
-                    RadDateRange.Checked = (.SrchArg.DateChoice = -1)
+                    RadDateRange.Checked = (.SrchArg.DateChoice = SearchEngine.DateChoice.NotSet)
                     If Not .SrchArg.StartDate = Nothing Then DateFrom.Value = .SrchArg.StartDate
                     If Not .SrchArg.EndDate = Nothing Then DateTo.Value = .SrchArg.EndDate
-                    If .SrchArg.DateChoice <> -1 Then cmbDate.SelectedIndex = .SrchArg.DateChoice
+                    If .SrchArg.DateChoice <> SearchEngine.DateChoice.NotSet Then cmbDate.SelectedIndex = .SrchArg.DateChoice
                 End With
             Else 'gSearchDB is Nothing or LoadFromSetting = True
 

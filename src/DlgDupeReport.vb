@@ -43,16 +43,16 @@ Public Class DlgDupeReport
         End If
         Dim accumnum As Integer
         Dim accumsize As Long
-        Dim SearchLimit As Integer
-        Dim SearchNum As Integer
-        Dim SearchSize As Long
+        Dim MarkedNum As Integer
+        Dim RemovedNum As Integer
+        Dim RemovedSize As Long
         ' enter accumulative savings
-        GetAccumStat(accumnum, accumsize, SearchNum, SearchSize, SearchLimit)
+        GetAccumStat(accumnum, accumsize, RemovedNum, RemovedSize, MarkedNum)
         If action.IndexOf(My.Resources.DialogMessage.RD_SaveSpaceAction) = 0 Then
-            ' Removal reports show SearchNum and SearchSize; all other actions show accumnum and
+            ' Removal reports show RemovedNum and RemovedSize; all other actions show accumnum and
             ' accumsize.
-            Label_AccumNum.Text = CStr(SearchNum)
-            Label_AccumSize.Text = FormatFileSize(SearchSize)
+            Label_AccumNum.Text = CStr(RemovedNum)
+            Label_AccumSize.Text = FormatFileSize(RemovedSize)
         Else
             Label_AccumNum.Text = CStr(accumnum)
             Label_AccumSize.Text = FormatFileSize(accumsize)

@@ -35,90 +35,90 @@ Public Class DlgMoreFriends
     Private Function AllInputValid() As Boolean
         ' Declarations
         Dim errmsg As String
-        Dim vemp, vinv As Boolean
+        Dim HasMissing, HasInvalid As Boolean
 
 
         ' All fields are compulsory or all have to be empty
-        vemp = False
+        HasMissing = False
         errmsg = ""
         ' A row is complete only when both boxes are non-empty, and whitespace counts as text. A
         ' row is flagged when exactly one of its two boxes is filled.
         If Not (TxtName1.Text <> "" And TxtEmail1.Text <> "") Then
             If Not (TxtName1.Text = "" And TxtEmail1.Text = "") Then
-                vemp = True
+                HasMissing = True
                 ' Builds a row list for the message; rows 1 and 3 give "1, 3".
                 errmsg = IIf(errmsg = "", "1", errmsg + ", 1")
             End If
         End If
         If Not (TxtName2.Text <> "" And TxtEmail2.Text <> "") Then
             If Not (TxtName2.Text = "" And TxtEmail2.Text = "") Then
-                vemp = True
+                HasMissing = True
                 errmsg = IIf(errmsg = "", "2", errmsg + ", 2")
             End If
         End If
         If Not (TxtName3.Text <> "" And TxtEmail3.Text <> "") Then
             If Not (TxtName3.Text = "" And TxtEmail3.Text = "") Then
-                vemp = True
+                HasMissing = True
                 errmsg = IIf(errmsg = "", "3", errmsg + ", 3")
             End If
         End If
         If Not (TxtName4.Text <> "" And TxtEmail4.Text <> "") Then
             If Not (TxtName4.Text = "" And TxtEmail4.Text = "") Then
-                vemp = True
+                HasMissing = True
                 errmsg = IIf(errmsg = "", "4", errmsg + ", 4")
             End If
         End If
         If Not (TxtName5.Text <> "" And TxtEmail5.Text <> "") Then
             If Not (TxtName5.Text = "" And TxtEmail5.Text = "") Then
-                vemp = True
+                HasMissing = True
                 errmsg = IIf(errmsg = "", "5", errmsg + ", 5")
             End If
         End If
 
         ' The address check runs only once every row is complete, so the user sees the
         ' missing-field message first.
-        If vemp Then
+        If HasMissing Then
             MsgBox(String.Format(My.Resources.DialogMessage.DMF_FieldMissing, errmsg), MsgBoxStyle.Exclamation)
             Return False
         End If
 
 
         ' Email validation
-        vinv = False
+        HasInvalid = False
         errmsg = ""
         ' Empty address boxes are skipped, because at this point they belong to empty rows.
         If TxtEmail1.Text <> "" Then
             If Not MainLib.EmailIsValid(TxtEmail1.Text) Then
-                vinv = True
+                HasInvalid = True
                 errmsg = IIf(errmsg = "", "1", errmsg + ", 1")
             End If
         End If
         If TxtEmail2.Text <> "" Then
             If Not MainLib.EmailIsValid(TxtEmail2.Text) Then
-                vinv = True
+                HasInvalid = True
                 errmsg = IIf(errmsg = "", "2", errmsg + ", 2")
             End If
         End If
         If TxtEmail3.Text <> "" Then
             If Not MainLib.EmailIsValid(TxtEmail3.Text) Then
-                vinv = True
+                HasInvalid = True
                 errmsg = IIf(errmsg = "", "3", errmsg + ", 3")
             End If
         End If
         If TxtEmail4.Text <> "" Then
             If Not MainLib.EmailIsValid(TxtEmail4.Text) Then
-                vinv = True
+                HasInvalid = True
                 errmsg = IIf(errmsg = "", "4", errmsg + ", 4")
             End If
         End If
         If TxtEmail5.Text <> "" Then
             If Not MainLib.EmailIsValid(TxtEmail5.Text) Then
-                vinv = True
+                HasInvalid = True
                 errmsg = IIf(errmsg = "", "5", errmsg + ", 5")
             End If
         End If
 
-        If vinv Then
+        If HasInvalid Then
             MsgBox(String.Format(My.Resources.DialogMessage.DMF_FieldInvalid, errmsg), MsgBoxStyle.Exclamation)
             Return False
         End If

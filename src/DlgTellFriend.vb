@@ -155,10 +155,10 @@ Public Class DlgTellFriend
         message = PreMailTemplate.ReadToEnd()
         PreMailTemplate.Close()
 
-        Dim NumOfDupe, NumOfOther, NumOfRecover As Integer
+        Dim NumOfDupe, NumOfMark, NumOfRecover As Integer
         Dim SizeOfDupe, SizeOfRecover As Long
         'Get accum stat
-        StatHelper.GetAccumStat(NumOfDupe, SizeOfDupe, NumOfRecover, SizeOfRecover, NumOfOther)
+        StatHelper.GetAccumStat(NumOfDupe, SizeOfDupe, NumOfRecover, SizeOfRecover, NumOfMark)
 
         'Replace some patterns
         'With more friends, each friend gets his own name
