@@ -1387,9 +1387,10 @@ Public Class MainForm
             ' also offered when mail items are marked.
             EnableMark = gSearchDB.GetNumberOfMarkedFile > 0 And pnlResult.dgvResult.RowCount > 0
         End If
-        MoveToolStripMenuItem.Enabled = EnableMark OrElse (gSearchDB IsNot Nothing AndAlso gSearchDB.GetNumberOfMarkedMail > 0)
+        Dim EnableFileOrMail As Boolean = EnableMark OrElse (gSearchDB IsNot Nothing AndAlso gSearchDB.GetNumberOfMarkedMail > 0)
+        MoveToolStripMenuItem.Enabled = EnableFileOrMail
         CopyToolStripMenuItem.Enabled = EnableMark And Not My.Settings.IsFreeEdition
-        SaveSpaceToolStripMenuItem.Enabled = EnableMark OrElse (gSearchDB IsNot Nothing AndAlso gSearchDB.GetNumberOfMarkedMail > 0)
+        SaveSpaceToolStripMenuItem.Enabled = EnableFileOrMail
     End Sub
 
     Private Sub DefinereportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinereportToolStripMenuItem.Click
