@@ -517,7 +517,7 @@ Public Class SearchSession
 
         ' This must be set before Search, which reads SrchArg to detect email mode.
         MainLib.gSearchDB.SrchArg = mySrchArgs
-        MainLib.gSearchDB.SortColumn = ""
+        If MainLib.gSearchDB.SortColumn <> "" Then MainLib.gSearchDB.SortColumn = ""
 
         ' A post-scan keeps the scanned rows and only clears marks and duplicates before
         ' comparing again.

@@ -105,6 +105,14 @@ Public Class ScanTests
     Public Sub SimilarContentGroupsNearlyEqualFiles()
         ' Not the unrelated random file, near the copied one in size, nor the unrelated padded one.
         Assert.Equal(New List(Of String) From {"big.bin,big.bin", "draft1.txt,draft2.txt", "program1 copy.bin,program1.bin", "report.txt,report.txt"}, ScanWith(DlgDefine.DefineType.SimilarFiles))
+        ' Exact match finds nothing in docs; the definition dialog's OK then compares the scanned
+        ' files again by similar content, and the result rows show.
+        Scan(PresetArgs(Path.Combine(Folder, "docs"), DlgDefine.DefineType.ExactDupesFiles))
+        Assert.Equal(0L, DB.GetUIResultCount())
+        Dim again As SearchEngine.SearchArgs = PresetArgs(Path.Combine(Folder, "docs"), DlgDefine.DefineType.SimilarFiles)
+        again.PostScan = True
+        Scan(again)
+        Assert.Equal(New List(Of String) From {"draft1.txt,draft2.txt"}, Groups(DB))
     End Sub
 
     <Fact>
