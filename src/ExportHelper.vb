@@ -21,9 +21,7 @@ Public Class ExportHelper
                 My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "." & FileTime)
             End If
             Select Case ExportType
-                Case EnumExportType.CSV
-                    MainLib.gSearchDB.ExportResult(Path, ExportType)
-                Case EnumExportType.XLS
+                Case EnumExportType.CSV, EnumExportType.XLS
                     MainLib.gSearchDB.ExportResult(Path, ExportType)
                 Case EnumExportType.XML
                     Dim dt As DataTable = MainLib.gSearchDB.ExportDataTable()

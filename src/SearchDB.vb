@@ -3729,9 +3729,9 @@ Public Class SearchDB
             Select Case ExportType
                 Case ExportHelper.EnumExportType.CSV
                     ' The Text driver takes the folder as DATABASE and the file name as the
-                    ' table, so "D:\x\r.csv" gives DATABASE=D:\x and table [r.csv]. A choose
-                    ' value of 1 writes a SheetResult sheet into the workbook at path; any
-                    ' other value leaves the statement empty.
+                    ' table, so "D:\x\r.csv" gives DATABASE=D:\x and table [r.csv]. XLS
+                    ' writes a SheetResult sheet into the workbook at path; any other type
+                    ' leaves the statement empty.
                     SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "].[" & path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
                 Case ExportHelper.EnumExportType.XLS
                     SQLExport = "Select distinctrow m.Marked, m.EntryID, m.Title, m.FromAddr, m.ToAddr, m.ReceivedDate, m.BodySize, d.MailFolder, g.DupeMailID into [Excel 8.0;DATABASE=" & path & "].[SheetResult] from (MailItems m inner join MailFolders d on m.folderId=d.EntryId) inner join DupeMails g on g.EntryID=m.EntryID Order by g.DupemailID"
